@@ -1,0 +1,38 @@
+Imports System.Security.Cryptography
+Imports DorveTro.LicEnc
+
+Namespace DorveTro
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class LicenseMgrForm
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Like the other String fields here, this stays Nothing until assigned.
+    ''' </summary>
+    Private ver As String
+
+    ''' <summary>
+    ''' Starts as Nothing, so any member access before a table is assigned throws
+    ''' NullReferenceException.
+    ''' </summary>
+    Private table As DataTable
+
+    Private arg() As String
+    ''' <summary>
+    ''' Starts at zero, like every Integer field here, until assigned.
+    ''' </summary>
+    Private argn As Integer
+    Private confirmation_code As String
+
+    'server link
+    Private URL As String
+
+    Private ali_user_name As String
+    Private ali_organisation As String
+    Private ali_feature_bits As Integer
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+End Class
+End Namespace
