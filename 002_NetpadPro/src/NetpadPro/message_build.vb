@@ -1,0 +1,4 @@
+Namespace NetpadPro
+Public Class message_build
+End Class
+End Namespace
