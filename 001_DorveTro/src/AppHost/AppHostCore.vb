@@ -1,5 +1,5 @@
 Namespace AppHost
-Friend NotInheritable Class AppHostCore
+Partial Friend NotInheritable Class AppHostCore
 
     ''' <summary>This machine's 24-character hardware id.</summary>
     Public Shared Function GetHardwareId() As String
