@@ -26,13 +26,13 @@ Partial Public Class LicenseMgrForm
     ''' ID and serial. If no confirmation code is stored and the command line has a dot, it installs
     ''' the file named there and exits.
     ''' </summary>
-    Private Sub LicenseMgrForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LicenseMgrForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         lang = GetSetting(ProductName, VERSION, "Language", System.Globalization.CultureInfo.CurrentCulture.Name)
         If Module1.lang = "" Then
             Module1.lang = ""
         End If
-        PopulateResourceStrings()
+        PopulateMemResString()
         Internationalise()
 
         Dim i As Integer
@@ -41,7 +41,7 @@ Partial Public Class LicenseMgrForm
 
         ' Read before the layout choice. A non-empty value selects the reactivation layout and
         ' also skips the command-line install below.
-        confirmation_code = GetSetting(ProductName, VERSION, "", "")
+        confirmation_code = GetSetting(ProductName, VERSION, "activationcode", "")
 
         If IsLicensed() Then
             BuyNowBtn.Enabled = False
@@ -49,8 +49,8 @@ Partial Public Class LicenseMgrForm
             GroupBox1.Text = LoadResstring(40)
             StatusLbl.Visible = True
             OrderMultipleLbl.Visible = False
-            CType(GetLinkLabel(Me), Control).Visible = False
-            CType(GetInstallLicenseMenuItem(Me), ToolStripMenuItem).Enabled = False
+            LinkLbl.Visible = False
+            menu_install_lic.Enabled = False
             ReactivateLicenseToolStripMenuItem.Visible = False
             Username_txt.Enabled = False
             Orgname_txt.Enabled = False
@@ -72,14 +72,14 @@ Partial Public Class LicenseMgrForm
             ' A licence that is present but not valid enables Transfer. A valid one shows its date
             ' instead.
             If IsLicenseValid() Then
-                CType(GetTransferLicenseMenuItem(Me), ToolStripMenuItem).Enabled = False
+                menu_transfer_lic.Enabled = False
                 StatusLbl.Text = LoadResstring(41) & "" & LoadResstring(42) & "" & GetLicenseDate().ToString
             Else
-                CType(GetTransferLicenseMenuItem(Me), ToolStripMenuItem).Enabled = True
+                menu_transfer_lic.Enabled = True
                 StatusLbl.Text = LoadResstring(43)
             End If
         Else
-            CType(GetTransferLicenseMenuItem(Me), ToolStripMenuItem).Enabled = False
+            menu_transfer_lic.Enabled = False
 
             If Len(confirmation_code) > 0 Then
                 BuyNowBtn.Enabled = False
@@ -88,8 +88,8 @@ Partial Public Class LicenseMgrForm
                 StatusLbl.Visible = True
                 StatusLbl.Text = LoadResstring(44)
                 OrderMultipleLbl.Visible = False
-                CType(GetLinkLabel(Me), Control).Visible = False
-                CType(GetInstallLicenseMenuItem(Me), ToolStripMenuItem).Enabled = False
+                LinkLbl.Visible = False
+                menu_install_lic.Enabled = False
                 ReactivateLicenseToolStripMenuItem.Visible = True
                 ReactivateLicenseToolStripMenuItem.Enabled = True
                 Username_txt.Enabled = False
@@ -101,8 +101,8 @@ Partial Public Class LicenseMgrForm
                 GroupBox1.Text = ""
                 StatusLbl.Visible = False
                 OrderMultipleLbl.Visible = True
-                CType(GetLinkLabel(Me), Control).Visible = True
-                CType(GetInstallLicenseMenuItem(Me), ToolStripMenuItem).Enabled = True
+                LinkLbl.Visible = True
+                menu_install_lic.Enabled = True
                 ReactivateLicenseToolStripMenuItem.Visible = False
                 ReactivateLicenseToolStripMenuItem.Enabled = False
                 Username_txt.Enabled = True
@@ -110,10 +110,10 @@ Partial Public Class LicenseMgrForm
                 auto_update_dis_chk.Enabled = True
             End If
 
-            Username_txt.Text = GetSetting(ProductName, VERSION, "", "")
-            Orgname_txt.Text = GetSetting(ProductName, VERSION, "", "")
+            Username_txt.Text = GetSetting(ProductName, VERSION, "user_name", "")
+            Orgname_txt.Text = GetSetting(ProductName, VERSION, "licorgname", "")
             ' *Auto Update.
-            auto_update_dis_chk.Checked = (CInt(Val(GetSetting(ProductName, VERSION, "AutoDisCheckUpdate", "False"))) And 1) = 1
+            auto_update_dis_chk.Checked = (CInt(Val(GetSetting(ProductName, VERSION, "autoupdate", "False"))) And 1) = 1
         End If
 
 #End Region
@@ -150,11 +150,11 @@ Partial Public Class LicenseMgrForm
         machineId = ""
         ' Shown on the form and compared later with the tail of the command-line file name.
         machineId = AppHost.AppHostCore.GetHardwareId()
-        hardware_id_txt.Text = machineId
+        Hid_txt.Text = machineId
 #End Region
 
 #Region "set form titles"
-        If Val(GetSetting(ProductName, VERSION, "", "False")) > 0 Then
+        If Val(GetSetting(ProductName, VERSION, "showserial", "False")) > 0 Then
             SerLbl.Text = "" & serialno()
             SerLbl.Visible = True
         Else

@@ -5,7 +5,7 @@ Namespace DorveTro
 Partial Public Class LicenseMgrForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub LicenseMgrForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LicenseMgrForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' Len of Nothing is 0, so a missing code also skips the registration page.
         If Len(confirmation_code) > 0 Then
             ali_user_name = GetSetting(LicenseTitle, "Licensing", "user_name", "")
@@ -78,7 +78,7 @@ Partial Public Class LicenseMgrForm
         Return Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Network Notepad\"
     End Function
 
-    Private Sub InstallALicenseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub InstallALicenseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menu_install_lic.Click
         Dim myFile As String
         Dim myFileName As String
         Dim myexename As String
@@ -128,11 +128,11 @@ Partial Public Class LicenseMgrForm
         End Try
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menu_exit.Click
         Application.Exit()
     End Sub
 
-    Private Sub LinkLbl_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLbl_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLbl.LinkClicked
         Dim url_temp As String
         url_temp = "http://" & country_shortcode & ".licensing.example/licenses/buy/"
         Try

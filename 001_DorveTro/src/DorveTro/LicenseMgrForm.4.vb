@@ -6,7 +6,7 @@ Namespace DorveTro
 Partial Public Class LicenseMgrForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub BuyNowBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BuyNowBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BuyNowBtn.Click
         Dim purchase_action As String
         Dim user_param As String
         Dim hid As String
@@ -15,7 +15,7 @@ Partial Public Class LicenseMgrForm
         ' VB's And evaluates both sides. Len returns 0 for Nothing, so an unset confirmation code
         ' counts as empty. Once licensed or confirmed, only the notice below is shown.
         If Not AppHost.AppHostCore.Licensed And Len(confirmation_code) = 0 Then
-            hid = CType(GetHardwareIdTextBox(Me), TextBox).Text
+            hid = Hid_txt.Text
             ' Only the length of this replaced text is checked. The purchase string below uses the
             ' raw text box value.
             user_param = Username_txt.Text.Replace(CStr(LoadResourceObject(1312)), CStr(LoadResourceObject(1584)))
@@ -41,7 +41,7 @@ Partial Public Class LicenseMgrForm
             End If
 
             ' The country code is also used in the link label text set in Internationalise.
-            purchase_action = CStr(LoadResourceObject(3686)) & Username_txt.Text & CStr(LoadResourceObject(3796)) & CType(GetOrganisationTextBox(Me), TextBox).Text & CStr(LoadResourceObject(3810)) & hid & CStr(LoadResourceObject(3824)) & auto_update & CStr(LoadResourceObject(3846)) & CStr(country_shortcode) & CStr(LoadResourceObject(3862))
+            purchase_action = CStr(LoadResourceObject(3686)) & Username_txt.Text & CStr(LoadResourceObject(3796)) & Orgname_txt.Text & CStr(LoadResourceObject(3810)) & hid & CStr(LoadResourceObject(3824)) & auto_update & CStr(LoadResourceObject(3846)) & CStr(country_shortcode) & CStr(LoadResourceObject(3862))
 
             Try
                 ' This fails when the system cannot open the string, for example when no handler
@@ -58,12 +58,12 @@ Partial Public Class LicenseMgrForm
         End If
     End Sub
 
-    Private Sub CopyBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CopyBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyAllBtn.Click
         Dim s As String
         Dim hid As String
         Dim auto_update As String
 
-        hid = CType(GetHardwareIdTextBox(Me), TextBox).Text
+        hid = Hid_txt.Text
 
         If auto_update_dis_chk.Checked Then
             auto_update = CStr(LoadResourceObject(3654))
@@ -83,8 +83,8 @@ Partial Public Class LicenseMgrForm
         ' Each entry is a caption, then the resource 1312 text, then the value, then the resource
         ' 1304 text. The captions reuse resources 3 to 6, the same ones the labels show.
         s = LoadResstring(3) & CStr(LoadResourceObject(1312)) & Username_txt.Text & CStr(LoadResourceObject(1304))
-        s = s & LoadResstring(4) & CStr(LoadResourceObject(1312)) & CType(GetOrganisationTextBox(Me), TextBox).Text & CStr(LoadResourceObject(1304))
-        s = s & LoadResstring(5) & CStr(LoadResourceObject(1312)) & CType(GetHardwareIdTextBox(Me), TextBox).Text & CStr(LoadResourceObject(1304))
+        s = s & LoadResstring(4) & CStr(LoadResourceObject(1312)) & Orgname_txt.Text & CStr(LoadResourceObject(1304))
+        s = s & LoadResstring(5) & CStr(LoadResourceObject(1312)) & Hid_txt.Text & CStr(LoadResourceObject(1304))
         s = s & LoadResstring(6) & CStr(LoadResourceObject(1312)) & auto_update & CStr(LoadResourceObject(1304))
         ' The confirmation line appears only when a code is set.
         If Len(confirmation_code) > 0 Then
@@ -98,7 +98,7 @@ Partial Public Class LicenseMgrForm
         Clipboard.SetText(s)
     End Sub
 
-    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_about.Click
         MessageBox.Show(CStr(LoadResourceObject(4054)) & ver, CStr(LoadResourceObject(1700)), MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
@@ -108,21 +108,21 @@ Partial Public Class LicenseMgrForm
         user_name_lbl.Text = LoadResstring(3)
         org_name_lbl.Text = LoadResstring(4)
         hid_lbl.Text = LoadResstring(5)
-        lic_opt_lbl.Text = LoadResstring(6)
+        LicenseOptionLbl.Text = LoadResstring(6)
         auto_update_dis_chk.Text = LoadResstring(7)
-        CType(GetOrderMultipleLabel(Me), Label).Text = LoadResstring(8)
-        CType(GetCopyAllButton(Me), ButtonBase).Text = LoadResstring(61)
-        CType(GetCopyHidButton(Me), ButtonBase).Text = LoadResstring(10)
-        CType(GetSaveButton(Me), ButtonBase).Text = LoadResstring(11)
-        CType(GetFileMenu(Me), ToolStripItem).Text = LoadResstring(12)
-        CType(GetInstallLicenseMenuItem(Me), ToolStripItem).Text = LoadResstring(13)
+        OrderMultipleLbl.Text = LoadResstring(8)
+        CopyAllBtn.Text = LoadResstring(61)
+        CopyHidBtn.Text = LoadResstring(10)
+        SaveBtn.Text = LoadResstring(11)
+        menu_file.Text = LoadResstring(12)
+        menu_install_lic.Text = LoadResstring(13)
         menu_about.Text = LoadResstring(14)
-        CType(GetExitMenu(Me), ToolStripItem).Text = LoadResstring(15)
-        CType(GetLinkLabel(Me), LinkLabel).Text = CStr(LoadResourceObject(3274)) & CStr(country_shortcode) & CStr(LoadResourceObject(3354))
-        CType(GetBuyNowButton(Me), ButtonBase).Text = LoadResstring(37)
-        CType(GetTransferLicenseMenuItem(Me), ToolStripItem).Text = LoadResstring(38)
-        CType(GetReactivateLicenseMenuItem(Me), ToolStripItem).Text = LoadResstring(39)
-        CType(GetOpenFolderMenu(Me), ToolStripItem).Text = LoadResstring(60)
+        menu_exit.Text = LoadResstring(15)
+        LinkLbl.Text = CStr(LoadResourceObject(3274)) & CStr(country_shortcode) & CStr(LoadResourceObject(3354))
+        BuyNowBtn.Text = LoadResstring(37)
+        menu_transfer_lic.Text = LoadResstring(38)
+        ReactivateLicenseToolStripMenuItem.Text = LoadResstring(39)
+        menu_open_folder.Text = LoadResstring(60)
     End Sub
 
     Public Sub PopulateFile1(ByVal path As String, ByVal pathpattern As String)
@@ -131,13 +131,13 @@ Partial Public Class LicenseMgrForm
             Exit Sub
         End If
 
-        CType(GetFileListBox(Me), ListBox).Items.Clear()
+        File1_lst.Items.Clear()
 
         Dim o As String
 
         ' Subfolders are not searched. Entries are the full paths returned by GetFiles.
         For Each o In My.Computer.FileSystem.GetFiles(path, SearchOption.SearchTopLevelOnly, pathpattern)
-            CType(GetFileListBox(Me), ListBox).Items.Add(o)
+            File1_lst.Items.Add(o)
         Next
     End Sub
 

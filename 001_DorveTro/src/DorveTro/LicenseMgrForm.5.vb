@@ -8,7 +8,7 @@ Partial Public Class LicenseMgrForm
 
 #End Region
 
-    Private Sub TransferLicenseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TransferLicenseToolStripMenuItem.Click
+    Private Sub TransferLicenseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_transfer_lic.Click
 
         Dim firstpart As String
         Dim checkchar As String
@@ -41,7 +41,7 @@ Partial Public Class LicenseMgrForm
 
                         ' Transfer is disabled at once, so it cannot run a second time before the
                         ' restart.
-                        TransferLicenseToolStripMenuItem.Enabled = False
+                        menu_transfer_lic.Enabled = False
 
                         If Not IsActivated() And Len(confirmation_code) > 0 Then
                             ReactivateLicenseToolStripMenuItem.Enabled = True
@@ -58,10 +58,10 @@ Partial Public Class LicenseMgrForm
 
                         LogAction("Starting " + URL)
 
-                        My.Forms.UrlForm.Text = LoadResstring(52)
-                        My.Forms.UrlForm.Message_lbl.Text = LoadResstring(46)
-                        My.Forms.UrlForm.URL_txt.Text = URL
-                        My.Forms.UrlForm.ShowDialog()
+                        URLFrm.Text = LoadResstring(52)
+                        URLFrm.Message = LoadResstring(46)
+                        URLFrm.URL = URL
+                        URLFrm.ShowDialog()
 
                         MessageBox.Show(LoadResstring(53), "License Manager", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -196,18 +196,18 @@ Partial Public Class LicenseMgrForm
         Return Hex(ss) + "." + hexstr + "." + snstr
     End Function
 
-    Private Sub CopyHIDBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyHIDBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyHidBtn.Click
         ' Copy Hardware ID to clipboard
-        Clipboard.SetText(HID_TextBox.Text)
+        Clipboard.SetText(Hid_txt.Text)
 
     End Sub
 
-    Private Sub LicenseMgrForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub LicenseMgrForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Save setting 
-        SaveSetting("Example Software", "LicenseManager", "user_name", User_Name_txt.Text)
+        SaveSetting("Example Software", "LicenseManager", "user_name", Username_txt.Text)
         SaveSetting("Example Software", "LicenseManager", "licorgname", Orgname_txt.Text)
 
-        If AutoUpdate_chk.Checked Then
+        If auto_update_dis_chk.Checked Then
             SaveSetting("Example Software", "LicenseManager", "autoupdate", "1")
         Else
             SaveSetting("Example Software", "LicenseManager", "autoupdate", "0")
@@ -217,7 +217,7 @@ Partial Public Class LicenseMgrForm
 
 #Region "Reactivate_license"
 
-    Private Sub ReactivateLicenseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReactivateLicenseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReactivateLicenseToolStripMenuItem.Click
 
         If Not IsActivated() Then
 

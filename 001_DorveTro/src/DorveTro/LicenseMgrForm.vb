@@ -7,9 +7,9 @@ Partial Public Class LicenseMgrForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Like the other String fields here, this stays Nothing until assigned.
+    ''' The program's version, shown by About; set once at start from the assembly's version.
     ''' </summary>
-    Private ver As String
+    Private ver As String = Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
 
     ''' <summary>
     ''' Starts as Nothing, so any member access before a table is assigned throws
@@ -17,7 +17,7 @@ Partial Public Class LicenseMgrForm
     ''' </summary>
     Private table As DataTable
 
-    Private arg() As String
+    Private arg(10) As String
     ''' <summary>
     ''' Starts at zero, like every Integer field here, until assigned.
     ''' </summary>

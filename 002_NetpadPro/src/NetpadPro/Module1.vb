@@ -1183,8 +1183,43 @@ Public Module Module1
     Public Sub BuildObjectFilenameTable()
     End Sub
     Public Function LoadResString(ByVal section As Short, ByVal myindex As Integer) As String
+        ' Looks for the line "<myindex>=<text>" between the section's "[<section>]" line and the
+        ' next section line; an id the language file lacks gives "".
+        Dim i As Integer
+        If section > UBound(language_section_pointer) OrElse language_section_pointer(section) = 0 Then Return ""
+        For i = language_section_pointer(section) + 1 To resource_lines
+            If Left(memresstring(i), 1) = "[" Then Exit For
+            If Left(memresstring(i), Len(CStr(myindex)) + 1) = myindex & "=" Then Return Mid(memresstring(i), Len(CStr(myindex)) + 2)
+        Next
+        Return ""
     End Function
+    ''' <summary>
+    ''' The License Manager's texts are section 1 of the language file.
+    ''' </summary>
+    Public Function LoadResString(ByVal myindex As Integer) As String
+        Return LoadResString(1, myindex)
+    End Function
+    ''' <summary>
+    ''' Reads the plain-text language file "&lt;lang&gt;.lan" beside the program (the English
+    ''' file "en.lan" when there is none for lang) into memresstring(1 .. resource_lines), and
+    ''' notes in language_section_pointer(n) the line of each "[n]" section header.
+    ''' </summary>
     Public Sub PopulateMemResString()
+        Dim path As String = AppDomain.CurrentDomain.BaseDirectory & lang & ".lan"
+        Dim lines() As String
+        Dim i As Integer
+        If Not IO.File.Exists(path) Then path = AppDomain.CurrentDomain.BaseDirectory & "en.lan"
+        lines = IO.File.ReadAllLines(path)
+        resource_lines = lines.Length
+        ReDim memresstring(resource_lines)
+        ReDim language_section_pointer(0)
+        For i = 1 To resource_lines
+            memresstring(i) = lines(i - 1)
+            If Left(memresstring(i), 1) = "[" Then
+                If Val(Mid(memresstring(i), 2)) > UBound(language_section_pointer) Then ReDim Preserve language_section_pointer(CInt(Val(Mid(memresstring(i), 2))))
+                language_section_pointer(CInt(Val(Mid(memresstring(i), 2)))) = i
+            End If
+        Next
     End Sub
     Public Sub CopyBufferToClipboard()
     End Sub
