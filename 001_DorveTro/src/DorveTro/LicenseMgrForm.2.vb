@@ -238,7 +238,7 @@ Partial Public Class LicenseMgrForm
 
                         ' ThrowException turns a user cancel in the copy dialog into an exception,
                         ' which the outer Catch reports.
-                        My.Computer.FileSystem.CopyFile(sourcePath, destPath, UIOption.AllDialogs, UICancelOption.ThrowException)
+                        FileIO.FileSystem.CopyFile(sourcePath, destPath, UIOption.AllDialogs, UICancelOption.ThrowException)
                         LogAction("" & sourcePath)
                         MessageBox.Show(Replace(LoadResstring(31), "", ""), "error", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If

@@ -94,7 +94,7 @@ Partial Public Class LicenseMgrForm
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
 
         myFile = OpenFileDialog1.FileName
-        myFileName = Microsoft.VisualBasic.Right(myFile, Len(myFile) - InStrRev(myFile, "\"))
+        myFileName = Microsoft.VisualBasic.Right(myFile, Len(myFile) - InStrRev(myFile, IO.Path.DirectorySeparatorChar))
         ' Keeps the name up to its first dot and adds ".lic", e.g. "site.v2.license" becomes
         ' "site.lic". A name with no dot makes Left get -1 and throw outside the Try.
         myexename = Microsoft.VisualBasic.Left(myFileName, InStr(myFileName, ".") - 1) & ".lic"
@@ -118,7 +118,7 @@ Partial Public Class LicenseMgrForm
         Try
             ' With DoNothing, a cancel in the shell dialog does not throw, so the success message
             ' and exit still run.
-            My.Computer.FileSystem.CopyFile(myFile, myFilePath, FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
+            FileIO.FileSystem.CopyFile(myFile, myFilePath, FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
             LogAction("License installed: " & myFile)
             MessageBox.Show(LoadResstring(18).Replace("%s", "Network Notepad"), "License Manager", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Application.Exit()
