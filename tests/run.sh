@@ -12,6 +12,7 @@ xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/Tes
 total=$(grep -oP 'Total: \K[0-9]+' "$log" | tail -1)
 failed=$(grep -oP 'Failed: \K[0-9]+' "$log" | tail -1)
 errors=$(grep -oP 'Errors: \K[0-9]+' "$log" | tail -1)
-echo "${total:-0} passed, 0 failed" | awk -v t="${total:-0}" -v f="${failed:-0}" -v e="${errors:-0}" '{print (t-f) " passed, " (f+e) " failed"}'
-[ "${total:-0}" -gt 0 ] || rc=1
+total=${total:-0}; failed=${failed:-0}; errors=${errors:-0}
+echo "$((total - failed)) passed, $((failed + errors)) failed"
+[ "$total" -gt 0 ] || rc=1
 exit $rc
