@@ -44,15 +44,15 @@ Partial Class LicenseChecker
                     ' Every byte is compared with no early exit, over the loaded payload's length.
                     ' An exception here, such as an index past the end of Key's payload, goes to
                     ' the Catch below and returns False.
-                    For index = 0 To DirectCast(loadedKey.Signature, App.Licensing2.AesStreamCipher.BlockComparer).get_Payload().Length - 1
-                        If DirectCast(loadedKey.Signature, App.Licensing2.AesStreamCipher.BlockComparer).get_Payload()(index) <> DirectCast(Key.Signature, App.Licensing2.AesStreamCipher.BlockComparer).get_Payload()(index) Then
+                    For index = 0 To DirectCast(loadedKey.Signature, App.Licensing2.AesStreamCipher.BlockComparer).Payload.Length - 1
+                        If DirectCast(loadedKey.Signature, App.Licensing2.AesStreamCipher.BlockComparer).Payload(index) <> DirectCast(Key.Signature, App.Licensing2.AesStreamCipher.BlockComparer).Payload(index) Then
                             signatureMatches = False
                         End If
                     Next
 
                     ' A payload shorter than 32 bytes is rejected even when every byte matched. A
                     ' zero-length payload would otherwise pass the loop above untouched.
-                    If DirectCast(loadedKey.Signature, App.Licensing2.AesStreamCipher.BlockComparer).get_Payload().Length < 32 Then
+                    If DirectCast(loadedKey.Signature, App.Licensing2.AesStreamCipher.BlockComparer).Payload.Length < 32 Then
                         signatureMatches = False
                     End If
 
@@ -69,7 +69,7 @@ Partial Class LicenseChecker
                         ' Fingerprints are recomputed on every check from the licence's four lock
                         ' options. They are written to Shared fields, so the last check by any
                         ' instance overwrites them.
-                        FingerprintMachine = App.Licensing2.AesStreamCipher.ColorConverter.GetMachineId()
+                        FingerprintMachine = App.Licensing2.AesStreamCipher.ColorConverter.GetMachineFingerprint()
                         FingerprintVolume = App.Licensing2.AesStreamCipher.ColorConverter.BuildGroupedKey(loadedKey.LockOption1, loadedKey.LockOption2, loadedKey.LockOption3, loadedKey.LockOption4)
                         FingerprintBoard = App.Licensing2.AesStreamCipher.ColorConverter.BuildSegmentedCode(loadedKey.LockOption1, loadedKey.LockOption2, loadedKey.LockOption3, loadedKey.LockOption4)
                         FingerprintProcessor = App.Licensing2.AesStreamCipher.ColorConverter.BuildHyphenatedCode(loadedKey.LockOption1, loadedKey.LockOption2, loadedKey.LockOption3, loadedKey.LockOption4)
@@ -223,13 +223,13 @@ Partial Class LicenseChecker
                     candidateMatches = True
                     ' The same byte comparison as in the single-file path. A mismatch or a payload
                     ' under 32 bytes moves on to the next file instead of returning.
-                    For byteIndex As Integer = 0 To DirectCast(candidate.Signature, App.Licensing2.AesStreamCipher.BlockComparer).get_Payload().Length - 1
-                        If DirectCast(Key.Signature, App.Licensing2.AesStreamCipher.BlockComparer).get_Payload()(byteIndex) <> DirectCast(candidate.Signature, App.Licensing2.AesStreamCipher.BlockComparer).get_Payload()(byteIndex) Then
+                    For byteIndex As Integer = 0 To DirectCast(candidate.Signature, App.Licensing2.AesStreamCipher.BlockComparer).Payload.Length - 1
+                        If DirectCast(Key.Signature, App.Licensing2.AesStreamCipher.BlockComparer).Payload(byteIndex) <> DirectCast(candidate.Signature, App.Licensing2.AesStreamCipher.BlockComparer).Payload(byteIndex) Then
                             candidateMatches = False
                         End If
                     Next
 
-                    If DirectCast(candidate.Signature, App.Licensing2.AesStreamCipher.BlockComparer).get_Payload().Length < 32 Then
+                    If DirectCast(candidate.Signature, App.Licensing2.AesStreamCipher.BlockComparer).Payload.Length < 32 Then
                         candidateMatches = False
                     End If
 
@@ -242,7 +242,7 @@ Partial Class LicenseChecker
                     ' without trying the remaining files.
                     If candidate.IsHardwareLocked = True Then
 
-                        FingerprintMachine = App.Licensing2.AesStreamCipher.ColorConverter.GetMachineId()
+                        FingerprintMachine = App.Licensing2.AesStreamCipher.ColorConverter.GetMachineFingerprint()
                         FingerprintVolume = App.Licensing2.AesStreamCipher.ColorConverter.BuildGroupedKey(candidate.LockOption1, candidate.LockOption2, candidate.LockOption3, candidate.LockOption4)
                         FingerprintBoard = App.Licensing2.AesStreamCipher.ColorConverter.BuildSegmentedCode(candidate.LockOption1, candidate.LockOption2, candidate.LockOption3, candidate.LockOption4)
                         FingerprintProcessor = App.Licensing2.AesStreamCipher.ColorConverter.BuildHyphenatedCode(candidate.LockOption1, candidate.LockOption2, candidate.LockOption3, candidate.LockOption4)

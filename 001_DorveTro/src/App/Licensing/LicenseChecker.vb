@@ -37,14 +37,14 @@ Namespace App.Licensing
                     Dim keyPath As String = ResourceStrings.StringTable.GetString(21688)
                     ' The LocalMachine subkey ends in the decoded payload itself, while the
                     ' CurrentUser subkey below ends in its hex form.
-                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey(keyRoot & keyPath & AesStreamCipher.DecodePayload(DirectCast(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).KeyBlock, AesStreamCipher.BlockComparer).get_Payload()))
+                    Microsoft.Win32.Registry.LocalMachine.CreateSubKey(keyRoot & keyPath & AesStreamCipher.DecodePayload(DirectCast(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).KeyBlock, AesStreamCipher.BlockComparer).Payload))
                 Catch
                 End Try
 
                 Try
                     Dim keyRoot As String = ResourceStrings.StringTable.GetString(20646)
                     Dim keyPath As String = ResourceStrings.StringTable.GetString(21688)
-                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey(keyRoot & keyPath & AesStreamCipher.Crc32Hasher.ToHexString(AesStreamCipher.DecodePayload(DirectCast(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).KeyBlock, AesStreamCipher.BlockComparer).get_Payload())))
+                    Microsoft.Win32.Registry.CurrentUser.CreateSubKey(keyRoot & keyPath & AesStreamCipher.Crc32Hasher.ToHexString(AesStreamCipher.DecodePayload(DirectCast(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).KeyBlock, AesStreamCipher.BlockComparer).Payload)))
                 Catch
                 End Try
 
@@ -53,7 +53,7 @@ Namespace App.Licensing
                     ' The folder name is the hex of a hash of a fixed string plus the decoded
                     ' payload. It sits under CommonApplicationData, so every user gets the same
                     ' folder for the same key.
-                    Dim uid As String = AesStreamCipher.Crc32Hasher.ToHexString(AesStreamCipher.ComputeHash(ResourceStrings.StringTable.GetString(22140) & AesStreamCipher.DecodePayload(DirectCast(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).KeyBlock, AesStreamCipher.BlockComparer).get_Payload())))
+                    Dim uid As String = AesStreamCipher.Crc32Hasher.ToHexString(AesStreamCipher.ComputeHash(ResourceStrings.StringTable.GetString(22140) & AesStreamCipher.DecodePayload(DirectCast(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).KeyBlock, AesStreamCipher.BlockComparer).Payload)))
                     IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & ResourceStrings.StringTable.GetString(20692) & uid)
 
                 Catch
@@ -62,7 +62,7 @@ Namespace App.Licensing
                 Try
                     ' The id is the lock-flag value encrypted with the key payload. It stays "" if
                     ' any step here fails.
-                    id = AesStreamCipher.EncryptText(AesStreamCipher.ColorConverter.ForwardFlagsValue(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).LockFlag1, DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).LockFlag2, DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).LockFlag3, DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).LockFlag4), DirectCast(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).KeyBlock, AesStreamCipher.BlockComparer).get_Payload())
+                    id = AesStreamCipher.EncryptText(AesStreamCipher.ColorConverter.ForwardFlagsValue(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).LockFlag1, DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).LockFlag2, DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).LockFlag3, DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).LockFlag4), DirectCast(DirectCast(LicenseSource, AesStreamCipher.DelegateForwarders).KeyBlock, AesStreamCipher.BlockComparer).Payload)
                 Catch
                 End Try
 
@@ -85,8 +85,8 @@ Namespace App.Licensing
                 ' The walk covers the length of the file's payload and never stops early. If the
                 ' reference payload is shorter, the indexing throws and the outer Catch returns
                 ' False.
-                For i As Integer = 0 To DirectCast(licenseFromFile.KeyBlock, AesStreamCipher.BlockComparer).get_Payload().Length - 1
-                    If DirectCast(licenseFromFile.KeyBlock, AesStreamCipher.BlockComparer).get_Payload()(i) <> DirectCast(reference.KeyBlock, AesStreamCipher.BlockComparer).get_Payload()(i) Then
+                For i As Integer = 0 To DirectCast(licenseFromFile.KeyBlock, AesStreamCipher.BlockComparer).Payload.Length - 1
+                    If DirectCast(licenseFromFile.KeyBlock, AesStreamCipher.BlockComparer).Payload(i) <> DirectCast(reference.KeyBlock, AesStreamCipher.BlockComparer).Payload(i) Then
                         [exit] = False
                     End If
                 Next
@@ -94,7 +94,7 @@ Namespace App.Licensing
                 ' A payload shorter than 32 bytes is rejected even when every byte matched. The
                 ' loop above only walks the file's own payload, so without this check a short or
                 ' empty payload would match any reference.
-                If (DirectCast(licenseFromFile.KeyBlock, AesStreamCipher.BlockComparer).get_Payload().Length < 32) Then [exit] = False
+                If (DirectCast(licenseFromFile.KeyBlock, AesStreamCipher.BlockComparer).Payload.Length < 32) Then [exit] = False
 
                 If (Not [exit]) Then
                     licenseFromFile.Release()

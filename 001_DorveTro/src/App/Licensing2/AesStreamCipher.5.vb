@@ -298,16 +298,16 @@ Partial Friend NotInheritable Class AesStreamCipher
         End Sub
 
         Public Shared Sub AppendInt(ByVal data As Integer)
-            ApplyPolynomial(BytesToUInt32(IntToBytes(data), 0))
+            BuildTable(BytesToUInt32(IntToBytes(data), 0))
         End Sub
 
         Public Shared Sub AppendLong(ByVal data As Long)
             ' Only the low 32 bits are kept. For example, &H100000005 becomes 5.
-            ApplyPolynomial(CUInt(data And &HFFFFFFFFL))
+            BuildTable(CUInt(data And &HFFFFFFFFL))
         End Sub
 
         Public Shared Sub AppendDefaultPolynomial()
-            ApplyPolynomial(&HEDB88320UI)
+            BuildTable(&HEDB88320UI)
         End Sub
 
         ''' <summary>
