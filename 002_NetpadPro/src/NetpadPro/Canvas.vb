@@ -33,6 +33,8 @@ Partial Public Class Canvas
     ''' Public, so any class holding a Canvas can change or replace it.
     ''' </summary>
     Public shape2_collection As Collection
+    'the toolset this window uses, counted from one (set by the Options dialog)
+    Public local_toolset As Integer
 
     Private ZoomCounter As Integer
     Private LastFileName As String

@@ -43,7 +43,11 @@ Partial Class LinksTableFrm
         Me.OkBtn.BackColor = System.Drawing.SystemColors.Control
         Me.OkBtn.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.OkBtn.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.OkBtn.Location = New System.Drawing.Point(316, 296)
+        Me.OkBtn.Name = "OkBtn"
         Me.OkBtn.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.OkBtn.Size = New System.Drawing.Size(75, 23)
+        Me.OkBtn.Text = "OK"
         Me.OkBtn.UseVisualStyleBackColor = False
         '
         'CancelBtn
@@ -51,19 +55,34 @@ Partial Class LinksTableFrm
         Me.CancelBtn.BackColor = System.Drawing.SystemColors.Control
         Me.CancelBtn.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.CancelBtn.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.CancelBtn.Location = New System.Drawing.Point(397, 296)
+        Me.CancelBtn.Name = "CancelBtn"
+        Me.CancelBtn.Size = New System.Drawing.Size(75, 23)
+        Me.CancelBtn.Text = "Cancel"
         Me.CancelBtn.UseVisualStyleBackColor = False
         '
         'RemoveFromTableBtn
         '
+        Me.RemoveFromTableBtn.Location = New System.Drawing.Point(89, 296)
+        Me.RemoveFromTableBtn.Name = "RemoveFromTableBtn"
+        Me.RemoveFromTableBtn.Size = New System.Drawing.Size(75, 23)
+        Me.RemoveFromTableBtn.Text = "Remove"
         Me.RemoveFromTableBtn.UseVisualStyleBackColor = True
         '
         'AddToTableBtn
         '
+        Me.AddToTableBtn.Location = New System.Drawing.Point(8, 296)
+        Me.AddToTableBtn.Name = "AddToTableBtn"
+        Me.AddToTableBtn.Size = New System.Drawing.Size(75, 23)
+        Me.AddToTableBtn.Text = "Add"
         Me.AddToTableBtn.UseVisualStyleBackColor = True
         '
         'image1
         '
         Me.image1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.image1.Location = New System.Drawing.Point(316, 216)
+        Me.image1.Name = "image1"
+        Me.image1.Size = New System.Drawing.Size(72, 72)
         '
         'DataGridView1
         '
@@ -72,47 +91,87 @@ Partial Class LinksTableFrm
         Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DataGridView1.EditMode = System.Windows.Forms.DataGridViewEditMode.EditOnEnter
         Me.DataGridView1.EnableHeadersVisualStyles = False
+        Me.DataGridView1.Location = New System.Drawing.Point(8, 8)
         Me.DataGridView1.MultiSelect = False
+        Me.DataGridView1.Name = "DataGridView1"
         Me.DataGridView1.RowHeadersVisible = False
         Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.DataGridView1.Size = New System.Drawing.Size(300, 200)
         '
         'CellTxt
         '
+        Me.CellTxt.Location = New System.Drawing.Point(8, 216)
+        Me.CellTxt.Name = "CellTxt"
+        Me.CellTxt.Size = New System.Drawing.Size(300, 20)
         '
         'LinkSelectionLst
         '
+        Me.LinkSelectionLst.Location = New System.Drawing.Point(316, 8)
+        Me.LinkSelectionLst.Name = "LinkSelectionLst"
+        Me.LinkSelectionLst.Size = New System.Drawing.Size(156, 96)
         '
         'LabelPosSelectionLst
         '
+        Me.LabelPosSelectionLst.Location = New System.Drawing.Point(316, 112)
+        Me.LabelPosSelectionLst.Name = "LabelPosSelectionLst"
+        Me.LabelPosSelectionLst.Size = New System.Drawing.Size(156, 96)
         '
         'LabelsGrpbox
         '
+        Me.LabelsGrpbox.Controls.Add(Me.NameLbl)
+        Me.LabelsGrpbox.Controls.Add(Me.NameTxt)
+        Me.LabelsGrpbox.Controls.Add(Me.AddressLbl)
+        Me.LabelsGrpbox.Controls.Add(Me.AddressTxt)
         Me.LabelsGrpbox.ForeColor = System.Drawing.Color.White
+        Me.LabelsGrpbox.Location = New System.Drawing.Point(8, 242)
+        Me.LabelsGrpbox.Name = "LabelsGrpbox"
+        Me.LabelsGrpbox.Size = New System.Drawing.Size(300, 46)
+        Me.LabelsGrpbox.Text = "Labels"
         '
         'AddressTxt
         '
         Me.AddressTxt.AutoSize = True
         Me.AddressTxt.BackColor = System.Drawing.Color.Transparent
+        Me.AddressTxt.Location = New System.Drawing.Point(206, 20)
+        Me.AddressTxt.Name = "AddressTxt"
         '
         'AddressLbl
         '
         Me.AddressLbl.AutoSize = True
         Me.AddressLbl.BackColor = System.Drawing.Color.Transparent
+        Me.AddressLbl.Location = New System.Drawing.Point(150, 20)
+        Me.AddressLbl.Name = "AddressLbl"
+        Me.AddressLbl.Text = "Address"
         '
         'NameLbl
         '
         Me.NameLbl.AutoSize = True
         Me.NameLbl.BackColor = System.Drawing.Color.Transparent
+        Me.NameLbl.Location = New System.Drawing.Point(6, 20)
+        Me.NameLbl.Name = "NameLbl"
+        Me.NameLbl.Text = "Name"
         '
         'NameTxt
         '
         Me.NameTxt.AutoSize = True
         Me.NameTxt.BackColor = System.Drawing.Color.Transparent
+        Me.NameTxt.Location = New System.Drawing.Point(50, 20)
+        Me.NameTxt.Name = "NameTxt"
         '
         'LinksTableFrm
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(292, 266)
+        Me.ClientSize = New System.Drawing.Size(480, 327)
+        Me.Controls.Add(Me.DataGridView1)
+        Me.Controls.Add(Me.LinkSelectionLst)
+        Me.Controls.Add(Me.LabelPosSelectionLst)
+        Me.Controls.Add(Me.CellTxt)
+        Me.Controls.Add(Me.image1)
+        Me.Controls.Add(Me.LabelsGrpbox)
+        Me.Controls.Add(Me.AddToTableBtn)
+        Me.Controls.Add(Me.RemoveFromTableBtn)
+        Me.Controls.Add(Me.OkBtn)
+        Me.Controls.Add(Me.CancelBtn)
         Me.Name = "LinksTableFrm"
         CType(Me.image1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()

@@ -20,6 +20,14 @@ Partial Public Class LinksTableFrm
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
+        ' The table exists from the start, so ProcessTable can run before the form loads, and the
+        ' grid shows its rows.
+        table = New DataTable
+        table.Columns.Add("text")
+        table.Columns.Add("posn")
+        table.Columns.Add("label_num")
+        DataGridView1.DataSource = table
+
     End Sub
 
     'Adds a new row to the table
@@ -52,7 +60,7 @@ Partial Public Class LinksTableFrm
 
     End Sub
 
-    Private Sub LinksTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LinksTable_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' label_type is set by ProcessTable, so that must run before the form loads. Any other
         ' value calls neither list filler.
@@ -93,11 +101,24 @@ Partial Public Class LinksTableFrm
 
 #Region "Procedures"
 
+    'Lists the link types: the link styles of the current page
     Public Sub LinkSelectionTypes()
+
+        LinkSelectionLst.Items.Clear()
+        With doc(current_doc).page(current_page)
+            For i As Integer = 1 To .link_styles_table_count
+                LinkSelectionLst.Items.Add(.link_styles_table(i).type)
+            Next
+        End With
 
     End Sub
 
+    'Lists the five label positions in compass_n .. compass_c order, so an item's index + 1 is its
+    'compass value
     Public Sub LinkSelectionNSEWC()
+
+        LabelPosSelectionLst.Items.Clear()
+        LabelPosSelectionLst.Items.AddRange(New Object() {"N", "S", "E", "W", "C"})
 
     End Sub
 

@@ -8,6 +8,16 @@ Namespace NetpadPro
 ''' references Nothing.
 ''' </summary>
 Public Module Module1
+    ''' <summary>
+    ''' True while an AsyncMsgFrm is open (set by AsyncMsgFrm.GetInstance, cleared when it is disposed).
+    ''' </summary>
+    Public AsyncMsgMonitoring As Boolean
+    ''' <summary>
+    ''' Label types for LinksTableFrm.ProcessTable: a notepad label lists link types; a picture-number
+    ''' label placed N, S, E, W or centre lists the compass positions. 0 matches neither.
+    ''' </summary>
+    Public Const clNotepadLabel As Integer = 1
+    Public Const lb_PicNum_col_NS_EW_sc As Integer = 2
 
     ''' <summary>
     ''' The type is inferred from the literal, so this constant is a String.

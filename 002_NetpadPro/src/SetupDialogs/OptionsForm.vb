@@ -114,8 +114,8 @@ Partial Friend Class OptionsForm
 		temp_toolset = (ToolsetCombo.SelectedIndex + 1)
 		' The tools window is shown only when the number actually changes, so reselecting the
 		' current toolset does nothing.
-		If (temp_toolset <> Form1.local_toolset) Then
-			Form1.local_toolset = ToolsetCombo.SelectedIndex + 1		'convert to local toolset
+		If (temp_toolset <> Canvas.local_toolset) Then
+			Canvas.local_toolset = ToolsetCombo.SelectedIndex + 1		'convert to local toolset
 			
 			ToolsForms.Show()
 			
@@ -137,7 +137,7 @@ Partial Friend Class OptionsForm
 	Private Sub WorkgroupLibraryPathTxt_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles WorkgroupLibraryPathTxt.TextChanged
 		' Runs on every edit of the path, including each keystroke, not only once the value is
 		' complete.
-		mainlibwindow.Show()
+		LibraryFrm.Show()
 		
 	End Sub
 	
@@ -202,6 +202,38 @@ Partial Friend Class OptionsForm
 	
 	Public Sub SetMaxOpenDocs(ByVal CatchIt As Integer)
 		
+	End Sub
+	
+	'lists the files the pattern matches (a folder followed by a name pattern) in the hidden list
+	Private Sub start_file_search(ByVal pattern As String)
+		Dim found As String
+		
+		found = Dir(pattern)
+		Do While found <> ""
+			HiddenLst.Items.Add(found)
+			found = Dir()
+		Loop
+		
+	End Sub
+	
+	'the user name goes to every open document, as the name its pages are updated by
+	Private Sub UpdateDocuments()
+		Dim i, p As Integer
+		
+		username = UserNameTxt.Text
+		If doc Is Nothing Then Exit Sub
+		For i = 0 To UBound(doc)
+			If doc(i).open Then
+				For p = 1 To doc(i).page_count
+					doc(i).page(p).page_settings.updatedby = username
+				Next
+			End If
+		Next
+		
+	End Sub
+	
+	Private Sub UnloadDialog()
+		Me.Close()
 	End Sub
 	
 
