@@ -44,12 +44,13 @@ Module Example
                 frm.ShowDialog()
                 Console.WriteLine(frm.List.Items.Count & " lines, visible " & frm.Visible)
             Case "copyingdata"
+                ' The notice has no control box: it closes itself after two seconds here.
                 Dim frm As New CopyingDataFrm
-                frm.Show()
-                Application.DoEvents()
-                Console.WriteLine(frm.MsgLbl.Text & " (visible " & frm.Visible & ")")
-                Threading.Thread.Sleep(2000)
-                frm.Close()
+                Dim closer As New Timer With {.Interval = 2000}
+                AddHandler closer.Tick, Sub() frm.Close()
+                closer.Start()
+                frm.ShowDialog()
+                Console.WriteLine(frm.MsgLbl.Text)
             Case "about"
                 Dim frm As New AboutDialog.AboutForm
                 Console.WriteLine(frm.ShowDialog().ToString())
