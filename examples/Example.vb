@@ -1,6 +1,7 @@
 ' Opens one window of part 002 (or the gradient dialog), named on the command line, the way the
 ' diagram window would: builds its input, shows it and prints its result.
 '   mono examples/bin/Debug/net48/Example.exe <window>
+'   (customInputBox, importcsv, template, linkstable [compass], asyncmsg, debug, copyingdata, about, options, gradient)
 Module Example
 
     Sub Main(ByVal args() As String)
@@ -30,7 +31,7 @@ Module Example
                 doc(1).page(1).link_styles_table(2).type = "dashed"
                 doc(1).page(1).link_styles_table_count = 2
                 Dim frm As New LinksTableFrm
-                frm.ProcessTable(1, 2, 3, 1, 1, If(args.Length > 1, lb_PicNum_col_NS_EW_sc, clNotepadLabel))
+                frm.ProcessTable(1, 2, 3, 1, 1, If(args.Length > 1 AndAlso args(1) = "compass", lb_PicNum_col_NS_EW_sc, clNotepadLabel))
                 Dim result As DialogResult = frm.ShowDialog()
                 Console.WriteLine(result.ToString() & " " & frm.DataGridView1.Rows.Count & " rows")
             Case "asyncmsg"
