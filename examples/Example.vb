@@ -74,6 +74,7 @@ Module Example
                 frm.MessageBoxText = "Example text over the gradient"
                 frm.ShowDialog()
                 Console.WriteLine(frm.MessageBoxCaption & " / " & frm.MessageBoxText)
+            ' (cases for the windows of part 002 go here)
             Case Else
                 Console.WriteLine("usage: Example <window>")
         End Select
