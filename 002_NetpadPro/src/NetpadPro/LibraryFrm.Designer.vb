@@ -71,6 +71,8 @@ Partial Class LibraryFrm
         Me.KeepProportionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ButtonTimer = New System.Windows.Forms.Timer(Me.components)
         Me.KeepVisibleToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
+        Me.DniTreeview = New System.Windows.Forms.TreeView()
         Me.LibraryContextMenuStrip.SuspendLayout()
         Me.Panel1.SuspendLayout()
         Me.MenuStrip1.SuspendLayout()
@@ -428,6 +430,14 @@ Partial Class LibraryFrm
         Me.KeepVisibleToolStripMenuItem.Size = New System.Drawing.Size(230, 22)
         Me.KeepVisibleToolStripMenuItem.Text = "Keep visible"
         '
+        'ProgressBar1
+        '
+        Me.ProgressBar1.Name = "ProgressBar1"
+        '
+        'DniTreeview
+        '
+        Me.DniTreeview.Name = "DniTreeview"
+        '
         'LibraryFrm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -496,5 +506,7 @@ Partial Class LibraryFrm
     Friend WithEvents KeepProportionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ButtonTimer As System.Windows.Forms.Timer
     Friend WithEvents KeepVisibleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents DniTreeview As System.Windows.Forms.TreeView
 End Class
 End Namespace

@@ -10,6 +10,7 @@ Public Class LibraryFrm
     Dim library_label_text As String
 
     Dim object_library_length As Integer
+    Dim library_key As Integer
     ''' <summary>
     ''' -1 marks no drag in progress. The drop handler tests these against NOT_SET, so the two must
     ''' agree.

@@ -1563,5 +1563,251 @@ Public Module Module1
     End Sub
 #End Region
 
+#Region "Library window"
+    ''' <summary>
+    ''' script_string is one line of an object's script, as the library reads it.
+    ''' </summary>
+    Partial Structure script
+        Dim script_string As String
+    End Structure
+    Public Const EMPTY As String = ""
+    ''' <summary>
+    ''' Marks an index that holds no value (no drag in progress, no library).
+    ''' </summary>
+    Public Const NOT_SET As Integer = -1
+    ''' <summary>
+    ''' Library bank types; any other bank type is a picture bank.
+    ''' </summary>
+    Public Const SINGLE_BANK As Integer = 1
+    Public Const EXTENDED_BANK As Integer = 2
+    Public Const DOUBLE_BANK As Integer = 3
+    ''' <summary>
+    ''' Objects in a bank of each type: one alphanumeric set of 36, digits with both letter cases,
+    ''' two sets, and the 256 labels a picture bank holds at most.
+    ''' </summary>
+    Public Const LIBRARY_SINGLE_OBJECT_COUNT As Integer = 36
+    Public Const LIBRARY_EXTENDED_OBJECT_COUNT As Integer = 62
+    Public Const LIBRARY_DOUBLE_OBJECT_COUNT As Integer = 72
+    Public Const LIBRARY_PICTURE_COUNT As Integer = 256
+    ''' <summary>
+    ''' Library_State: how a library loads. Any other state loads nothing.
+    ''' </summary>
+    Public Const SLOW_LOAD As Integer = 1
+    Public Const FULL_LIBRARY_BOOK_LOAD As Integer = 2
+    Public Const SCRIPT_ONLY_SLOW_LOAD As Integer = 3
+    Public Const SCRIPT_ONLY_BOOK_LOAD As Integer = 4
+    ''' <summary>
+    ''' Library_Changed: how a library has changed since it was read or written.
+    ''' </summary>
+    Public Const NOT_CHANGED_TEXT As Integer = 0
+    Public Const CHANGE_BY_METHOD_USED As Integer = 1
+    Public Const CHANGED_SELECTION As Integer = 2
+    Public Const CHANGED_SCRIPT As Integer = 3
+    Public Const CHANGED_CUT_SELECTION As Integer = 4
+    Public Const CHANGED_REBUILD_LIBRARY As Integer = 5
+    ''' <summary>
+    ''' library_bank_status while pictures are built: read back, or written.
+    ''' </summary>
+    Public Const Library_Read As Integer = 1
+    Public Const Library_Write As Integer = 2
+    ''' <summary>
+    ''' ClearPictures: before a library loads, and once it has loaded.
+    ''' </summary>
+    Public Const LOAD_LIBRARY As Integer = 1
+    Public Const CLEAR_LIBRARY As Integer = 2
+    Public Const RESET_LIBRARY As Integer = 1
+    ''' <summary>
+    ''' Places in an object's fields (name, colour, width, height): the colour is the second item of
+    ''' a shape Collection; width and height are items 2 and 3 of a decoded line. A decoded script
+    ''' line holds name, script, picture number and revision.
+    ''' </summary>
+    Public Const SHAPE_OBJECT_COLOR As Integer = 2
+    Public Const SHAPE_PICTURE_SHAPE_WIDTH As Integer = 2
+    Public Const SHAPE_PICTURE_SHAPE_HEIGHT As Integer = 3
+    Public Const SHAPE_SCRIPT_PICTURE_NUMBER As Integer = 2
+    Public Const COLOR_WHITE As Integer = &HFFFFFF
+    ''' <summary>
+    ''' Object labels count in base 36: ten digits, then the letters from a.
+    ''' </summary>
+    Public Const n_numbers As Integer = 10
+    Public Const LowestAlpha36Index As Integer = 10
+    Public Const ASCII_LOWERCASE_A As Integer = 97
+    Public Const alpha_numeric_1_low_character As Integer = 10
+    Public Const alpha_num_1 As Integer = 1
+    Public ReadOnly SET_MODE_RESET As Cursor = Cursors.Default
+    Public Structure netpad_options
+        Dim library_read_only As Boolean
+        Dim Pen_Size_Limit As Boolean
+        Dim Debug_Library As Boolean
+    End Structure
+    Public Netpad_Option As netpad_options
+    ''' <summary>
+    ''' The open libraries, and the program's working window (the diagram window).
+    ''' </summary>
+    Public libraries As New LibraryList
+    Public ReadOnly Property WorkingFrm() As Canvas
+        Get
+            Return My.Forms.Canvas
+        End Get
+    End Property
+    Public ErrorString As String
+    ''' <summary>
+    ''' The text of the next notice sent to the output.
+    ''' </summary>
+    Public Cat As String
+    Public labeleditor_background_color As String = "&HFFFFFF"
+    Public library_form_drawing_index As Integer
+    Public line_number_char_index As Integer
+    ''' <summary>
+    ''' The library window's picture boxes (1-based), library_pictureboxes to a row.
+    ''' </summary>
+    Public pics As New Microsoft.VisualBasic.Collection
+    Public library_pictureboxes As Integer = 6
+    Public library_width As Integer = 6
+    Public library_height As Integer = 6
+    Public recent_files As New List(Of String)
+
+    ''' <summary>
+    ''' Reads a library file into a new library and returns its key.
+    ''' </summary>
+    Public Function OpenLibraryFromFile(ByVal file As String) As Integer
+        Return libraries.AddLibrary(LibraryRecord.ReadFromFile(file))
+    End Function
+    ''' <summary>
+    ''' The key of the library at a place in the list, or NOT_SET when there is none.
+    ''' </summary>
+    Public Function ReadLibraryKey(ByVal index As Integer) As Integer
+        If (libraries.libs(index) Is Nothing) Then
+            Return NOT_SET
+        End If
+        Return index
+    End Function
+    ''' <summary>
+    ''' Sends one output command (TEXT, BOX, ...) to the debug window's list.
+    ''' </summary>
+    Public Sub SendOutput(ByVal command As String)
+        My.Forms.DebugFrm.List.Items.Add(command)
+    End Sub
+    ''' <summary>
+    ''' Empties the library window's picture boxes; once a library is cleared they are hidden too.
+    ''' </summary>
+    Public Sub ClearPictures(ByVal mode As Integer)
+        For Each pic As PictureBox In pics
+            pic.Image = Nothing
+            If (mode = CLEAR_LIBRARY) Then
+                pic.Visible = False
+            End If
+        Next
+    End Sub
+    ''' <summary>
+    ''' A picture number kept within the 0 to LIBRARY_PICTURE_COUNT pictures a library holds.
+    ''' </summary>
+    Public Function MakeSafePictureArray(ByVal number As Object) As Integer
+        Return Math.Max(0, Math.Min(LIBRARY_PICTURE_COUNT, CInt(number)))
+    End Function
+    Public Function NullInd(ByVal value As Object) As Object
+        If (value Is Nothing OrElse IsDBNull(value)) Then
+            Return Nothing
+        End If
+        Return value
+    End Function
+    ''' <summary>
+    ''' The number a drag text starts with ("12_" gives 12).
+    ''' </summary>
+    Public Function NumOffset(ByVal drag_text As String) As Integer
+        Return CInt(Val(Split(drag_text, "_")(0)))
+    End Function
+    ''' <summary>
+    ''' The text left once the leading spaces and digits are taken off.
+    ''' </summary>
+    Public Function ILtrim(ByVal text As String) As String
+        Return LTrim(text).TrimStart("0123456789".ToCharArray())
+    End Function
+    ''' <summary>
+    ''' The number of a letter: a to z give 0 to 25, A to Z give 26 to 51, anything else 52.
+    ''' </summary>
+    Public Function Alpha_String_num(ByVal text As String) As Integer
+        Dim letter As Char = text.Chars(0)
+        If (letter >= "a"c And letter <= "z"c) Then
+            Return Asc(letter) - ASCII_LOWERCASE_A
+        ElseIf (letter >= "A"c And letter <= "Z"c) Then
+            Return Asc(letter) - Asc("A"c) + 26
+        End If
+        Return 52
+    End Function
+    ''' <summary>
+    ''' The picture number a picture box's name holds.
+    ''' </summary>
+    Public Function Source_num(ByVal name As String) As Integer
+        Return CInt(Val(name))
+    End Function
+    ''' <summary>
+    ''' The selection runs from the library object the pointer is on (library_object_pointer) over
+    ''' the places of shape_array. A paste needs something cut first.
+    ''' </summary>
+    Public Function CreateArrayFromSelection(ByVal library As LibraryRecord, ByVal highlighted As Integer, ByVal paste As Boolean, ByVal source As String, ByRef shape_array() As Integer, ByRef start_index As Integer) As Boolean
+        start_index = library_object_pointer
+        If (start_index < 1 Or start_index + highlighted > library.object_library_shapes.objects.Length - 1) Then
+            ErrorString = source
+            Return False
+        End If
+        If (paste And zcopy_count = 0) Then
+            Return False
+        End If
+        For index As Integer = 0 To highlighted
+            shape_array(index) = start_index + index
+        Next
+        Return True
+    End Function
+    ''' <summary>
+    ''' Copies the objects at the places of shape_array into copy_buffer and, when remove is set,
+    ''' leaves their places blank.
+    ''' </summary>
+    Public Sub CutSelection(ByVal library As LibraryRecord, ByVal highlighted As Integer, ByVal shape_array() As Integer, ByVal remove As Boolean, ByVal paste_kind As String)
+        ReDim copy_buffer(highlighted)
+        For index As Integer = 0 To highlighted
+            copy_buffer(index) = Join(library.object_library_shapes.objects(shape_array(index)).FileLines().ToArray(), vbCrLf)
+            If (remove) Then
+                library.object_library_shapes.objects(shape_array(index)) = LibraryObject.Blank()
+            End If
+        Next
+        zcopy_count = highlighted + 1
+        object_paste_type = paste_kind
+    End Sub
+    ''' <summary>
+    ''' Puts the objects of copy_buffer at the places of shape_array; the objects they replace go
+    ''' on the undo stack as a new step. Without keep_buffer the buffer is emptied.
+    ''' </summary>
+    Public Sub PasteSelection(ByVal library As LibraryRecord, ByVal highlighted As Integer, ByVal x As Integer, ByVal y As Integer, ByVal shape_array() As Integer, ByVal keep_buffer As Boolean, ByVal type As String, ByVal multiple As Boolean, ByVal undo_stack As ArrayList, ByVal redraw As Boolean)
+        Dim undo As New Microsoft.VisualBasic.Collection
+
+        For index As Integer = 0 To Math.Min(highlighted, zcopy_count - 1)
+            undo.Add(library.object_library_shapes.objects(shape_array(index)).safe_shape_object, CStr(shape_array(index)))
+            library.object_library_shapes.objects(shape_array(index)) = LibraryObject.FromFileLines(Split(copy_buffer(index), vbCrLf))
+        Next
+        undo_stack.Insert(0, undo)
+        paste_type = type
+        multipaste = multiple
+        desired_left = x
+        desired_top = y
+        If (Not keep_buffer) Then
+            zcopy_count = 0
+        End If
+        If (redraw) Then
+            WorkingFrm.Invalidate()
+        End If
+    End Sub
+    Public Sub AddToRecentFiles(ByVal file As String)
+        recent_files.Remove(file)
+        recent_files.Insert(0, file)
+    End Sub
+    ''' <summary>
+    ''' Opens the help page of a section, a page in the help folder beside the program.
+    ''' </summary>
+    Public Sub DisplayHelpPage(ByVal section As String)
+        Process.Start(System.IO.Path.Combine(Application.StartupPath, "help", LCase(section) & ".htm"))
+    End Sub
+#End Region
+
 End Module
 End Namespace
