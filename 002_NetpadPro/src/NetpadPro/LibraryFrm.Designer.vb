@@ -445,6 +445,7 @@ Partial Class LibraryFrm
         Me.ClientSize = New System.Drawing.Size(876, 550)
         Me.Controls.Add(Me.Panel1)
         Me.Name = "LibraryFrm"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "Library"
         Me.LibraryContextMenuStrip.ResumeLayout(False)
         Me.Panel1.ResumeLayout(False)

@@ -1748,7 +1748,6 @@ Public Module Module1
     Public Function CreateArrayFromSelection(ByVal library As LibraryRecord, ByVal highlighted As Integer, ByVal paste As Boolean, ByVal source As String, ByRef shape_array() As Integer, ByRef start_index As Integer) As Boolean
         start_index = library_object_pointer
         If (start_index < 1 Or start_index + highlighted > library.object_library_shapes.objects.Length - 1) Then
-            ErrorString = source
             Return False
         End If
         If (paste And zcopy_count = 0) Then
