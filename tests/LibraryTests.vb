@@ -73,7 +73,11 @@ Public Class LibraryTests
         Assert.Equal("net.nep", library.LibraryFileName)
         Assert.Equal(Library_Write, library.Select_All.library_bank_status)
         Assert.Equal(LIBRARY_SINGLE_OBJECT_COUNT * WorkingFrm.Label_Max_Height, library.Select_All.scan_lines_written)
+        ' The load ends hidden; shown again, the window stays where the library placed it.
         Assert.False(frm.Visible)
+        frm.Show()
+        Application.DoEvents()
+        Assert.Equal(New Drawing.Point(WorkingFrm.Location.X + 25, WorkingFrm.Location.Y + 85), frm.Location)
     End Sub
 
     <Fact>
