@@ -15,6 +15,7 @@ Public Class LicenseManagerTests
     Private ReadOnly cc As String = Globalization.RegionInfo.CurrentRegion.TwoLetterISORegionName.ToLowerInvariant()
     Private ReadOnly savedSettings As String(,)
     Private ReadOnly logBefore As String
+    Private ReadOnly logExisted As Boolean
     Private ReadOnly created As New List(Of String)
     Private ReadOnly forms As New List(Of Form)
     ' Forms that Application.Exit tried to close: the exit is cancelled so the test can go on.
@@ -31,7 +32,8 @@ Public Class LicenseManagerTests
     Public Sub New()
         savedSettings = GetAllSettings(App, Sect)
         ClearSettings()
-        logBefore = If(IO.File.Exists(logPath), IO.File.ReadAllText(logPath), "")
+        logExisted = IO.File.Exists(logPath)
+        logBefore = If(logExisted, IO.File.ReadAllText(logPath), "")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -46,7 +48,7 @@ Public Class LicenseManagerTests
                 SaveSetting(App, Sect, savedSettings(i, 0), savedSettings(i, 1))
             Next
         End If
-        IO.File.WriteAllText(logPath, logBefore)
+        If logExisted Then IO.File.WriteAllText(logPath, logBefore) Else IO.File.Delete(logPath)
         For Each p In created
             IO.File.Delete(p)
         Next
