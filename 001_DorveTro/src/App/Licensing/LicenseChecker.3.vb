@@ -29,7 +29,7 @@ Partial Class LicenseChecker
             Return DirectCast(ActiveFile, System.ComponentModel.License)
         End If
         If allowExceptions Then
-            Throw New System.ComponentModel.LicenseException(type, instance)
+            Throw New System.ComponentModel.LicenseException(type)
         End If
         Return Nothing
     End Function
