@@ -5,7 +5,7 @@ Namespace DorveTro
 Partial Public Class LicenseMgrForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub LicenseMgrForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LicenseMgrForm_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' Len of Nothing is 0, so a missing code also skips the registration page.
         If Len(confirmation_code) > 0 Then
             ali_user_name = GetSetting(LicenseTitle, "Licensing", "user_name", "")
@@ -78,7 +78,7 @@ Partial Public Class LicenseMgrForm
         Return Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Network Notepad\"
     End Function
 
-    Private Sub InstallALicenseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub InstallALicenseToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menu_install_lic.Click
         Dim myFile As String
         Dim myFileName As String
         Dim myexename As String
@@ -94,7 +94,7 @@ Partial Public Class LicenseMgrForm
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return
 
         myFile = OpenFileDialog1.FileName
-        myFileName = Microsoft.VisualBasic.Right(myFile, Len(myFile) - InStrRev(myFile, "\"))
+        myFileName = Microsoft.VisualBasic.Right(myFile, Len(myFile) - InStrRev(myFile, IO.Path.DirectorySeparatorChar))
         ' Keeps the name up to its first dot and adds ".lic", e.g. "site.v2.license" becomes
         ' "site.lic". A name with no dot makes Left get -1 and throw outside the Try.
         myexename = Microsoft.VisualBasic.Left(myFileName, InStr(myFileName, ".") - 1) & ".lic"
@@ -118,7 +118,7 @@ Partial Public Class LicenseMgrForm
         Try
             ' With DoNothing, a cancel in the shell dialog does not throw, so the success message
             ' and exit still run.
-            My.Computer.FileSystem.CopyFile(myFile, myFilePath, FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
+            FileIO.FileSystem.CopyFile(myFile, myFilePath, FileIO.UIOption.AllDialogs, FileIO.UICancelOption.DoNothing)
             LogAction("License installed: " & myFile)
             MessageBox.Show(LoadResstring(18).Replace("%s", "Network Notepad"), "License Manager", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Application.Exit()
@@ -128,11 +128,11 @@ Partial Public Class LicenseMgrForm
         End Try
     End Sub
 
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menu_exit.Click
         Application.Exit()
     End Sub
 
-    Private Sub LinkLbl_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLbl_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLbl.LinkClicked
         Dim url_temp As String
         url_temp = "http://" & country_shortcode & ".licensing.example/licenses/buy/"
         Try
