@@ -168,10 +168,6 @@ Public Class LibraryRecord
     ''' </summary>
     Public UndoStack As New ArrayList
     Public pictures() As Bitmap
-    ''' <summary>
-    ''' The drawing the pictures were last built for.
-    ''' </summary>
-    Public drawing_index As Integer
 
     Public ReadOnly Property LibraryFileName() As String
         Get
@@ -304,7 +300,6 @@ Public Class LibraryRecord
         Using g As Graphics = Graphics.FromImage(pictures(index))
             g.Clear(ColorTranslator.FromOle(CInt(line_split(SHAPE_OBJECT_COLOR - 1))))
         End Using
-        Me.drawing_index = drawing_index
         Select_All.scan_lines_written = Select_All.scan_lines_written + height
         Return True
     End Function
