@@ -74,7 +74,6 @@ Module Example
                 frm.MessageBoxText = "Example text over the gradient"
                 frm.ShowDialog()
                 Console.WriteLine(frm.MessageBoxCaption & " / " & frm.MessageBoxText)
-            ' (cases for the windows of part 002 go here)
             Case "library"
                 ' The library window on the sample library beside the example: opened as the diagram
                 ' window opens it, shown until it is closed (which hides it), then the library it held.
@@ -84,9 +83,7 @@ Module Example
                 Dim shown As LibraryRecord = libraries.libs(0)
                 Console.WriteLine("library " & shown.LibraryFileName & ": " & libraries.library_count & " open, " & _
                                   (shown.object_library_shapes.objects.Length - 1) & " objects, window " & _
-                                  frm.Size.Width & "x" & frm.Size.Height & _
-                                  ", pictures " & shown.Select_All.scan_lines_written & " scan lines, prompt " & _
-                                  frm.PromptSaveLibrary().ToString())
+                                  frm.Size.Width & "x" & frm.Size.Height)
                 frm.Dispose()
             Case Else
                 Console.WriteLine("usage: Example <window>")
