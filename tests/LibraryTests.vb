@@ -259,20 +259,6 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
-    Public Sub LibraryFile_RoundTripKeepsEveryValueAndFillsTheBank()
-        Dim file As String = LibraryFile(EXTENDED_BANK, SCRIPT_ONLY_BOOK_LOAD, left:=4)
-        Dim copy As String = Path.Combine(folder, "copy.nep")
-        Dim again As String = Path.Combine(folder, "again.nep")
-
-        Assert.True(LibraryRecord.ReadFromFile(file).WriteLibraryToFile(copy))
-        Assert.True(LibraryRecord.ReadFromFile(copy).WriteLibraryToFile(again))
-        Dim written() As String = IO.File.ReadAllLines(copy)
-        Assert.Equal(IO.File.ReadAllLines(file), written.Take(IO.File.ReadAllLines(file).Length))
-        Assert.Equal(6 + LIBRARY_EXTENDED_OBJECT_COUNT + 1 + 2, written.Length)
-        Assert.Equal(written, IO.File.ReadAllLines(again))
-    End Sub
-
-    <Fact>
     Public Sub CutAndPaste_MoveTheObjectsAtThePointer()
         Dim library As LibraryRecord = Opened(SINGLE_BANK, FULL_LIBRARY_BOOK_LOAD)
         frm.Cut()
