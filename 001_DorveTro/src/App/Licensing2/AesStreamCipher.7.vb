@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.Security.Cryptography
-Imports System.Text
-
 Namespace App.Licensing2
 Partial Friend NotInheritable Class AesStreamCipher
 

@@ -1,9 +1,3 @@
-Imports System.IO
-Imports System.Net.NetworkInformation
-Imports System.Security.Cryptography
-Imports System.Text
-Imports System.Text.RegularExpressions
-
 Namespace App.Licensing2
 Partial Friend NotInheritable Class AesStreamCipher
 
