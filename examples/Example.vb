@@ -17,7 +17,6 @@ Module Example
                 Dim result As DialogResult = frm.ShowDialog()
                 Console.WriteLine(result.ToString() & " " & frm.CSVDataRichText.Text.Replace(vbLf, "|"))
             Case "template"
-                IO.Directory.CreateDirectory(GlobalClass.CurrentUserDirectory & "\RP\")
                 Dim frm As New TemplateFrm
                 frm.ShowDialog()
                 Console.WriteLine(If(frm.Cancelled, "Cancelled", "OK " & frm.TemplateFilename))

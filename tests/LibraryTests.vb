@@ -87,7 +87,7 @@ Public Class LibraryTests
 
         Assert.Equal(New Drawing.Point(WorkingFrm.Location.X + 5, WorkingFrm.Location.Y + 75), frm.Location)
         Assert.Equal(FormStartPosition.Manual, frm.StartPosition)
-        Assert.Equal(New Drawing.Size(500, 300), frm.Size)
+        Assert.Equal(New Drawing.Size(WorkingFrm.DefaultLibraryWidth, WorkingFrm.DefaultLibraryHeight), frm.Size)
         Assert.False(frm.HideToolStripBtn.Available)
         Assert.True(frm.ExitToolStripBtn.Available)
     End Sub
@@ -165,7 +165,7 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
-    Public Sub Shown_FillsTheComboAndRebuildAddsOrRemovesOneEntry()
+    Public Sub Shown_FillsTheComboAndRebuildAddsOrRemovesTheDifference()
         Opened(SINGLE_BANK, FULL_LIBRARY_BOOK_LOAD)
         frm.Show()
         Application.DoEvents()
@@ -174,7 +174,7 @@ Public Class LibraryTests
         OpenLibraryFromFile(LibraryFile(SINGLE_BANK, SLOW_LOAD))
         OpenLibraryFromFile(LibraryFile(SINGLE_BANK, SLOW_LOAD))
         frm.RebuildLibraryCombo()
-        Assert.Equal(New Object() {"net.nep", 3}, frm.LibraryCombo.Items.Cast(Of Object)().ToArray())
+        Assert.Equal(New Object() {"net.nep", "net.nep", "net.nep"}, frm.LibraryCombo.Items.Cast(Of Object)().ToArray())
 
         libraries.RemoveLibrary(2)
         libraries.RemoveLibrary(1)

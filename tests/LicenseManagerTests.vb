@@ -264,6 +264,13 @@ Public Class LicenseManagerTests
         Assert.Equal({"Licensing website|", url}, boxes.Seen)
         Assert.Equal(url, Clipboard.GetText())
         Assert.Empty(exits)
+        ' Copy with the address cleared leaves the clipboard as it was.
+        Using u As New URLFrm
+            u.Show()
+            u.URL = ""
+            u.CopyBtn.PerformClick()
+        End Using
+        Assert.Equal(url, Clipboard.GetText())
 
         boxes.Input = "WRONG-CODE"
         f.ReactivateLicenseToolStripMenuItem.PerformClick()

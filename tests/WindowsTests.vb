@@ -92,6 +92,16 @@ Public Class WindowsTests
         Dim saved = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)
         Try
+            ' Before the RP folder exists the list is empty (Mono hands a Load failure to ThreadException).
+            Dim failure As Exception = Nothing
+            Dim onFailure As Threading.ThreadExceptionEventHandler = Sub(s, e) failure = e.Exception
+            AddHandler Application.ThreadException, onFailure
+            Using empty As New TemplateFrm
+                empty.Show()
+                Assert.Equal(0, empty.TemplateLst.Items.Count)
+            End Using
+            RemoveHandler Application.ThreadException, onFailure
+            Assert.Null(failure)
             Dim rp = GlobalClass.CurrentUserDirectory & "\RP\"
             Directory.CreateDirectory(rp)
             File.WriteAllText(rp & "one.frg", "")
@@ -176,8 +186,12 @@ Public Class WindowsTests
             frm.CopyAllBtn.PerformClick()
             Assert.Equal("one" & vbCrLf & "two" & vbCrLf, Clipboard.GetText().Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
             Assert.Equal(2, frm.AsyncMsgLst.SelectedItems.Count)
+            Assert.Same(frm, AsyncMsgFrm.GetInstance())
         End Using
         Assert.False(AsyncMsgMonitoring)
+        Using again = AsyncMsgFrm.GetInstance()
+            Assert.False(again.IsDisposed)
+        End Using
     End Sub
 
     <Fact>
@@ -189,6 +203,8 @@ Public Class WindowsTests
             Assert.Equal(0, frm.List.Items.Count)
             frm.Close()
             Assert.False(frm.Visible)
+            frm.Show()
+            Assert.True(frm.Visible)
         End Using
         Using frm As New CopyingDataFrm
             frm.Show()

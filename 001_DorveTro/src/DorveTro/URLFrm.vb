@@ -38,8 +38,10 @@ Public Class URLFrm
     End Sub
 
     Private Sub CopyBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyBtn.Click
-        ' Clipboard.SetText throws on an empty URL, so callers must set a non-empty URL first.
-        Clipboard.SetText(URLTxt.Text)
+        ' Clipboard.SetText rejects an empty string, so an empty URL is not copied.
+        If URLTxt.Text <> "" Then
+            Clipboard.SetText(URLTxt.Text)
+        End If
     End Sub
 End Class
 End Namespace

@@ -30,7 +30,7 @@ Public Class AsyncMsgFrm
     Private Sub AsyncMsgLst_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles AsyncMsgLst.KeyPress
         ' The Escape character code, 27, equals Keys.Escape.
         If Asc(e.KeyChar) = Keys.Escape Then
-            OkBtn_Click(sender, New System.EventArgs)
+            OkBtn.PerformClick()
         End If
     End Sub
 
@@ -49,23 +49,24 @@ Public Class AsyncMsgFrm
     Friend Shared Function IsEnabled() As Boolean
         IsEnabled = False
 
-        Return False
+        Return Not (Asyncfrm Is Nothing)
 
     End Function
 
     Friend Shared Function GetInstance() As AsyncMsgFrm
         GetInstance = Nothing
 
-        ' IsEnabled returns False, so every call creates a new window and sets AsyncMsgMonitoring.
+        ' An open window is restored and returned; otherwise a new one is made and AsyncMsgMonitoring set.
         If IsEnabled() Then
             ResetDesignerState()
-            Return Nothing
+            Return Asyncfrm
         End If
 
 
         AsyncMsgMonitoring = True
 
-        Return New AsyncMsgFrm
+        Asyncfrm = New AsyncMsgFrm
+        Return Asyncfrm
 
     End Function
 End Class

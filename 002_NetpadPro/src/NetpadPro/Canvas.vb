@@ -712,8 +712,8 @@ Partial Public Class Canvas
     ''' returns zero when that thread has no active window. GetForegroundWindow can return a window
     ''' owned by another process.
     ''' </summary>
-    Private Declare Function GetActiveWindow Lib "user32" () As Long
-    Private Declare Function GetForegroundWindow Lib "user32" () As Long
+    Private Declare Function GetActiveWindow Lib "user32" () As IntPtr
+    Private Declare Function GetForegroundWindow Lib "user32" () As IntPtr
     ''' <summary>
     ''' The caller owns the hdc. When it comes from Graphics.GetHdc, Graphics.ReleaseHdc must run
     ''' before that Graphics draws again, or later GDI+ calls on it fail. Results differ per device,
@@ -730,11 +730,11 @@ Partial Public Class Canvas
     ''' </summary>
     Private Declare Auto Function FindWindow Lib "user32.dll" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
     ''' <summary>
-    ''' A nonzero result only means the handle names some window right now. Window handles are
+    ''' A True result only means the handle names some window right now. Window handles are
     ''' reused after a window is destroyed, so a handle kept in a field can pass this test while
     ''' pointing at a different window.
     ''' </summary>
-    Public Declare Function IsWindow Lib "user32" (ByVal hwnd As IntPtr) As Long
+    Public Declare Function IsWindow Lib "user32" (ByVal hwnd As IntPtr) As Boolean
 
 End Class
 End Namespace

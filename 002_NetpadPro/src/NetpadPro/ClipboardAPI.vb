@@ -11,7 +11,7 @@ Public Class ClipboardAPI
     Public Declare Function CloseClipboard Lib "user32.dll" () As Boolean
     Public Declare Function GetClipboardData Lib "user32.dll" (ByVal uFormat As Integer) As IntPtr
     Public Declare Function IsClipboardFormatAvailable Lib "user32.dll" (ByVal uFormat As Integer) As Short
-    Public Declare Function GetEnhMetaFileBits Lib "gdi32.dll" (ByVal hemf As Int32, ByVal cbBuffer As Int32, ByVal lpbBuffer() As Byte) As Short
+    Public Declare Function GetEnhMetaFileBits Lib "gdi32.dll" (ByVal hemf As IntPtr, ByVal cbBuffer As UInt32, ByVal lpbBuffer() As Byte) As UInt32
 
 End Class
 End Namespace

@@ -12,7 +12,9 @@ Public Class DebugFrm
 
     End Sub
 
-    Private Sub DebugFrm_FormClosing(sender As Object, e As EventArgs) Handles Me.FormClosing
+    Private Sub DebugFrm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' A user's close only hides the window, so its messages stay for the next Show.
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
         Me.Hide()
     End Sub
 End Class

@@ -61,15 +61,13 @@ Public Class LibraryFrm
             Me.Location = New Point(WorkingFrm.Location.X + 5, WorkingFrm.Location.Y + 75)
 
             Me.Size = New Size(WorkingFrm.DefaultLibraryWidth, WorkingFrm.DefaultLibraryHeight)
+        Else
+            Me.Width = libraries.libs(library_key).Window_Width
+            Me.Height = libraries.libs(library_key).Window_Height
         End If
 
         ' Recreated on every open so highlights from a previously loaded library are dropped.
         highlight_label_objects = New Microsoft.VisualBasic.Collection
-
-        ' Width and Height are set again from the library record, so after the fallback above only
-        ' the fallback location remains.
-        Me.Width = libraries.libs(library_key).Window_Width
-        Me.Height = libraries.libs(library_key).Window_Height
 
         If (Netpad_Option.library_read_only = True And Not Me.MenuStrip1.Visible) Then
             Me.HideToolStripBtn.Visible = False
@@ -131,19 +129,16 @@ Public Class LibraryFrm
             objects_in_library = LIBRARY_PICTURE_COUNT
         End If
 
-        ' This is a ceiling division by ButtonTimer.Interval, so changing the timer interval
-        ' changes the row count. For example, 256 objects with an interval of 100 give (256 + 99)
-        ' \ 100 = 3 rows.
-        Me.library_pic_row_count = (objects_in_library + Me.ButtonTimer.Interval - 1) \ Me.ButtonTimer.Interval
+        ' A ceiling division by the row width: 256 objects at 6 to a row give (256 + 5) \ 6 = 43 rows.
+        Me.library_pic_row_count = (objects_in_library + library_pictureboxes - 1) \ library_pictureboxes
 
         If (override = "TRUE") Then
             If (Netpad_Option.Pen_Size_Limit = True) Then
                 ' If the color of a line is black, it can only be one of 16 colors.
                 ' If it is white, it can only be 2 colors beyond 16 for a total of 18.
                 libraries.libs(library_key).Select_All.color_limit = 18
-                ' This loop covers objects(0) through objects(objects_in_library), one more entry
-                ' than the build loops, which read 1 through objects_in_library.
-                For line_number = 0 To objects_in_library
+                ' Like the build loops, this reads objects 1 through objects_in_library.
+                For line_number = 1 To objects_in_library
                     temp_shape_object = libraries.libs(library_key).object_library_shapes.objects(line_number).safe_shape_object
                     If (CStr(temp_shape_object.Item(SHAPE_OBJECT_COLOR)) <> "&HFFFFFF") Then
                         ' Produce two lines - middle color and outline.
@@ -443,10 +438,10 @@ Cleanup:
             If (CInt(line_split(SHAPE_SCRIPT_PICTURE_NUMBER)) > tmp_height) Then
                 tmp_height = CInt(line_split(SHAPE_SCRIPT_PICTURE_NUMBER))
             End If
-
-            ' Increase the tmp_height so it includes 0.
-            tmp_height = tmp_height + 1
         Next
+
+        ' Increase the tmp_height so it includes 0.
+        tmp_height = tmp_height + 1
 
         Return True
     End Function
@@ -741,15 +736,15 @@ Cleanup:
 
     Public Sub RebuildLibraryCombo()
 
-        ' Only one item is added or removed per call, so a difference of two needs two calls. The
-        ' added item is the count itself, not a file name.
-        If Me.LibraryCombo.Items.Count > libraries.library_count Then
+        ' Items past the last library are taken away; each missing library's file name is added.
+        Do While Me.LibraryCombo.Items.Count > libraries.library_count
             ' Take away
             Me.LibraryCombo.Items.RemoveAt(libraries.library_count)
-        ElseIf Me.LibraryCombo.Items.Count < libraries.library_count Then
+        Loop
+        Do While Me.LibraryCombo.Items.Count < libraries.library_count
             ' Add the difference
-            Me.LibraryCombo.Items.Add(libraries.library_count)
-        End If
+            Me.LibraryCombo.Items.Add(libraries.libs(Me.LibraryCombo.Items.Count).LibraryFileName)
+        Loop
 
     End Sub
 
@@ -757,10 +752,9 @@ Cleanup:
 
 
     ''' <summary>
-    ''' KeyPress runs before the typed character reaches the box. The copy holds the text as it was
-    ''' before this key.
+    ''' TextChanged runs after the box's text changed, so the copy holds the latest key.
     ''' </summary>
-    Private Sub LibrarySearchTxt_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles LibrarySearchTxt.KeyPress
+    Private Sub LibrarySearchTxt_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LibrarySearchTxt.TextChanged
         ' Bring input up to the form below.
         Me.LibraryTextEntryTxt.Text = LibrarySearchTxt.Text
 

@@ -11,7 +11,8 @@ Public Class TemplateFrm
     Private Sub TemplateFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.TemplateLst.Items.Clear()
         Dim di As New IO.DirectoryInfo(GlobalClass.CurrentUserDirectory & "\RP\")
-        ' Throws if the RP folder does not exist.
+        ' Until the RP folder exists the list stays empty.
+        If Not di.Exists Then Exit Sub
         Dim aryFi As IO.FileInfo() = di.GetFiles("*.frg")
         Dim fi As IO.FileInfo
         For Each fi In aryFi
@@ -33,7 +34,8 @@ Public Class TemplateFrm
 
     'ok
     Private Sub OkBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkBtn.Click
-        ' If no template is selected, this stores Nothing while still reporting OK.
+        ' With no template selected, OK does nothing.
+        If Me.TemplateLst.SelectedItem Is Nothing Then Exit Sub
         Me.TemplateFilename = Me.TemplateLst.SelectedItem
         Me.TemplateSelected = True
         Me.Cancelled = False
