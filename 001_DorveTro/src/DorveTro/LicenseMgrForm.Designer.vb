@@ -365,6 +365,9 @@ Partial Class LicenseMgrForm
     Friend WithEvents BuyNowBtn As System.Windows.Forms.Button
     Friend WithEvents LinkLbl As System.Windows.Forms.LinkLabel
     Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents hardware_id_txt As System.Windows.Forms.TextBox
+    Friend WithEvents lic_opt_lbl As System.Windows.Forms.Label
+    Friend WithEvents TransferLicenseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class
 End Namespace
