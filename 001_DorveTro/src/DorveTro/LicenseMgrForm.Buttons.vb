@@ -41,7 +41,7 @@ Partial Public Class LicenseMgrForm
             End If
 
             ' The country code is also used in the link label text set in Internationalise.
-            purchase_action = CStr(LoadResourceObject(3686)) & Username_txt.Text & CStr(LoadResourceObject(3796)) & Orgname_txt.Text & CStr(LoadResourceObject(3810)) & hid & CStr(LoadResourceObject(3824)) & auto_update & CStr(LoadResourceObject(3846)) & CStr(country_shortcode) & CStr(LoadResourceObject(3862))
+            purchase_action = CStr(LoadResourceObject(3686)) & Username_txt.Text & CStr(LoadResourceObject(3796)) & Orgname_txt.Text & CStr(LoadResourceObject(3810)) & hid & CStr(LoadResourceObject(3824)) & auto_update & CStr(LoadResourceObject(3846)) & country_shortcode & CStr(LoadResourceObject(3862))
 
             Try
                 ' This fails when the system cannot open the string, for example when no handler
@@ -118,7 +118,7 @@ Partial Public Class LicenseMgrForm
         menu_install_lic.Text = LoadResstring(13)
         menu_about.Text = LoadResstring(14)
         menu_exit.Text = LoadResstring(15)
-        LinkLbl.Text = CStr(LoadResourceObject(3274)) & CStr(country_shortcode) & CStr(LoadResourceObject(3354))
+        LinkLbl.Text = CStr(LoadResourceObject(3274)) & country_shortcode & CStr(LoadResourceObject(3354))
         BuyNowBtn.Text = LoadResstring(37)
         menu_transfer_lic.Text = LoadResstring(38)
         ReactivateLicenseToolStripMenuItem.Text = LoadResstring(39)
@@ -141,7 +141,7 @@ Partial Public Class LicenseMgrForm
         Next
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_open_folder.Click
+    Private Sub OpenFolderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menu_open_folder.Click
         Process.Start(AppDomain.CurrentDomain.BaseDirectory)
     End Sub
 

@@ -16,9 +16,9 @@ Partial Public Class LicenseMgrForm
     ' The features (user_name, licorgname, featurebits) of the licence that passed the check.
     Private sortedlist_ As New SortedList
 
-    Private NotInheritable Class talrovanRepreSwitch
+    Private NotInheritable Class DefaultFeatures
         ' Feature bits used when none are stored: no feature (bit 1, auto update, is off).
-        Public Const sample_bits As Integer = 0
+        Public Const feature_bits As Integer = 0
     End Class
 
     ' Two-letter code of this machine's region, in lower case, e.g. "gb": the subdomain of the

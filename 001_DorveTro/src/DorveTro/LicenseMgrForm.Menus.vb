@@ -11,7 +11,7 @@ Partial Public Class LicenseMgrForm
             ali_user_name = GetSetting(LicenseTitle, "Licensing", "user_name", "")
             ali_organisation = GetSetting(LicenseTitle, "Licensing", "organisation", "")
             ' CInt throws if the stored value is not numeric.
-            ali_feature_bits = CInt(GetSetting(LicenseTitle, "Licensing", "feature_bits", CStr(talrovanRepreSwitch.sample_bits)))
+            ali_feature_bits = CInt(GetSetting(LicenseTitle, "Licensing", "feature_bits", CStr(DefaultFeatures.feature_bits)))
 
             URLFrm.Text = LoadResstring(45)
             URLFrm.Message = LoadResstring(46)

@@ -1,5 +1,4 @@
 Imports System.Security.Cryptography
-Imports DorveTro.LicEnc
 
 Namespace DorveTro
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -11,16 +10,9 @@ Partial Public Class LicenseMgrForm
     ''' </summary>
     Private ver As String = Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString()
 
-    ''' <summary>
-    ''' Starts as Nothing, so any member access before a table is assigned throws
-    ''' NullReferenceException.
-    ''' </summary>
     Private table As DataTable
 
     Private arg(10) As String
-    ''' <summary>
-    ''' Starts at zero, like every Integer field here, until assigned.
-    ''' </summary>
     Private argn As Integer
     Private confirmation_code As String
 

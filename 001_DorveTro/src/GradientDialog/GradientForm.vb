@@ -220,8 +220,6 @@ Friend Class GradientForm
 			' Draw the control's background with a gradient brush.
 			a.Graphics.FillRectangle(DGrdnBrush, rect)
 			DGrdnBrush.Dispose()
-			Dim brs As New SolidBrush(Me.ForeColor)
-			brs.Dispose()
 		End Sub 'OnPaint
 	End Class
 	Private Sub button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
