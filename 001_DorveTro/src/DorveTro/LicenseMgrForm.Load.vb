@@ -140,14 +140,11 @@ Partial Public Class LicenseMgrForm
 #End Region
 
 #Region "suite setup values"
-        Dim [cstr] As String
-        [cstr] = ""
-        ArgExtract([cstr], "mem#")
+        ArgExtract("", "mem#")
 #End Region
 
 #Region "Generate Unique Machine ID to associate license to"
         Dim machineId As String
-        machineId = ""
         ' Shown on the form and compared later with the tail of the command-line file name.
         machineId = AppHost.AppHostCore.GetHardwareId()
         Hid_txt.Text = machineId
