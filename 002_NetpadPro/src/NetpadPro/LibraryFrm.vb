@@ -654,8 +654,7 @@ Cleanup:
         End If
 
         Dim destination As Integer
-        Dim d As String = e.Data.GetData(System.String.Empty.GetType)
-        DndSourceShapeIndex = CInt(ProgressBar1.Value + NumOffset(d))
+        DndSourceShapeIndex = ProgressBar1.Value + NumOffset(e.Data.GetData(System.String.Empty.GetType))
 
         ' Move items are just exchanged.
         e.Effect = DragDropEffects.Move
