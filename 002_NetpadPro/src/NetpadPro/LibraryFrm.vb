@@ -12,10 +12,9 @@ Public Class LibraryFrm
     Dim object_library_length As Integer
     Dim library_key As Integer
     ''' <summary>
-    ''' -1 marks no drag in progress. The drop handler tests these against NOT_SET, so the two must
-    ''' agree.
+    ''' NOT_SET marks no drag in progress; the drop handler tests these against it.
     ''' </summary>
-    Dim DndSourceShapeIndex As Integer = -1, DndLastTargetIndex As Integer = -1
+    Dim DndSourceShapeIndex As Integer = NOT_SET, DndLastTargetIndex As Integer = NOT_SET
     Dim move_library_object_dialog As Boolean
     Dim Moving_Mouse As Boolean
 
