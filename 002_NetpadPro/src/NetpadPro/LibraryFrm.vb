@@ -355,7 +355,7 @@ Cleanup:
         Dim pic_char As Integer = LowestAlpha36Index
         Dim alpha_pic_char As Integer = LowestAlpha36Index
         Dim assign As Integer = ASCII_LOWERCASE_A
-        Dim uline As Integer = library_pictureboxes
+        Dim pictureboxes_before_load As Integer = library_pictureboxes
 
         ' Send the task to the more universal Library function
         Call LoadLibrary("FALSE")
@@ -363,7 +363,7 @@ Cleanup:
         library_undo_stack = New Microsoft.VisualBasic.Collection
 
         ' This block runs only if the load changed library_pictureboxes.
-        If (uline <> library_pictureboxes) Then
+        If (pictureboxes_before_load <> library_pictureboxes) Then
             ' Shift the line number down two lines when words were found.
             line_number_char_index = pic_char - 2
 
