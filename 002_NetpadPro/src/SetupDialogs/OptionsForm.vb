@@ -22,25 +22,19 @@ Partial Friend Class OptionsForm
 	Private Declare Function RegSetValue Lib "advapi32.dll" Alias "RegSetValueA"(ByVal HKEY As Integer, ByVal lpSubKey As String, ByVal dwType As Integer, ByVal lpData As String, ByVal cbData As Integer) As Integer
 		
 	Public Sub ApplySettings()
-		Dim lang_dir As String
-		
-		lang_dir = dir1.Text
 		
 		' As with the other searches, the folder text must end in a separator for the "*.lan"
 		' pattern to land inside it.
-		start_file_search(lang_dir & "*.lan")
+		start_file_search(dir1.Text & "*.lan")
 		
 		
 	End Sub
 	
 	Public Sub LoadSettings()
-		Dim usr_path As String
 		
 		' Unlike the other searches, no pattern is appended here, so the text box content is
 		' passed as it stands.
-		usr_path = PathTxt.Text
-		
-		start_file_search(usr_path)
+		start_file_search(PathTxt.Text)
 		
 	End Sub
 	
@@ -85,11 +79,7 @@ Partial Friend Class OptionsForm
 	End Sub
 	
 	Private Sub DefaultDiagramBtn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DefaultDiagramBtn.Click
-		Dim cur_path As String
-		
-		cur_path = dir3.Text
-		
-		start_file_search(cur_path & "*.sdf")
+		start_file_search(dir3.Text & "*.sdf")
 		
 	End Sub
 	
@@ -107,14 +97,11 @@ Partial Friend Class OptionsForm
 	End Sub
 	
 	Private Sub ToolsetCombo_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolsetCombo.SelectedIndexChanged
-		Dim temp_toolset As Integer
-		
 		' SelectedIndex is zero-based while local_toolset counts from one, so the first entry
 		' (index 0) maps to toolset 1; with nothing selected the index is -1 and this gives 0.
-		temp_toolset = (ToolsetCombo.SelectedIndex + 1)
 		' The tools window is shown only when the number actually changes, so reselecting the
 		' current toolset does nothing.
-		If (temp_toolset <> Canvas.local_toolset) Then
+		If ((ToolsetCombo.SelectedIndex + 1) <> Canvas.local_toolset) Then
 			Canvas.local_toolset = ToolsetCombo.SelectedIndex + 1		'convert to local toolset
 			
 			ToolsForms.Show()
@@ -126,11 +113,7 @@ Partial Friend Class OptionsForm
 	
 	'UPGRADE_WARNING: Event WorkgroupLibBtn.Click may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
 	Private Sub WorkgroupLibBtn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles WorkgroupLibBtn.Click
-		Dim cur_path As String
-		
-		cur_path = dir4.Text
-		
-		start_file_search(cur_path & "*.lib")
+		start_file_search(dir4.Text & "*.lib")
 		
 	End Sub
 	
