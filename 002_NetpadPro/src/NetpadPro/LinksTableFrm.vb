@@ -4,7 +4,7 @@ Partial Public Class LinksTableFrm
 #Region " Fields "
 
     Private table As DataTable
-    Private col_left, col_text, col_links, element_num, object_num, label_type As Integer
+    Private col_text, col_posn, col_label_num, element_num, object_num, label_type As Integer
     'Defines if table has entries from Tables window link symbol button click
     Private has_table_entries As Boolean
     'relative positions for selection list
@@ -78,11 +78,9 @@ Partial Public Class LinksTableFrm
 
         ' Each call starts from an empty table, and rows from an earlier call are dropped.
         table.Rows.Clear()
-        ' The fields are named differently from the parameters: text_col goes to col_left,
-        ' posn_col to col_text, and label_num_col to col_links.
-        col_left = text_col
-        col_text = posn_col
-        col_links = label_num_col
+        col_text = text_col
+        col_posn = posn_col
+        col_label_num = label_num_col
         element_num = row
         ' The object_num and label_type parameters shadow the fields, so Me. is required; without
         ' it the values would go back into the parameters.
