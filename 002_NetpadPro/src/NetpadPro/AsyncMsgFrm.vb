@@ -47,15 +47,11 @@ Public Class AsyncMsgFrm
     End Sub
 
     Friend Shared Function IsEnabled() As Boolean
-        IsEnabled = False
-
         Return Not (Asyncfrm Is Nothing)
 
     End Function
 
     Friend Shared Function GetInstance() As AsyncMsgFrm
-        GetInstance = Nothing
-
         ' An open window is restored and returned; otherwise a new one is made and AsyncMsgMonitoring set.
         If IsEnabled() Then
             ResetDesignerState()
