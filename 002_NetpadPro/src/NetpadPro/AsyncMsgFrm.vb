@@ -39,22 +39,22 @@ Public Class AsyncMsgFrm
         Asyncfrm = Nothing
     End Sub
 
-    Friend Shared Sub ResetDesignerState()
+    Friend Shared Sub RestoreOpenWindow()
         If Not (Asyncfrm Is Nothing) Then
             Asyncfrm.WindowState = FormWindowState.Normal
         End If
 
     End Sub
 
-    Friend Shared Function IsEnabled() As Boolean
+    Friend Shared Function IsOpen() As Boolean
         Return Not (Asyncfrm Is Nothing)
 
     End Function
 
     Friend Shared Function GetInstance() As AsyncMsgFrm
         ' An open window is restored and returned; otherwise a new one is made and AsyncMsgMonitoring set.
-        If IsEnabled() Then
-            ResetDesignerState()
+        If IsOpen() Then
+            RestoreOpenWindow()
             Return Asyncfrm
         End If
 
