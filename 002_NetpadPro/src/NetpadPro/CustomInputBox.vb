@@ -50,10 +50,10 @@ Public Class CustomInputBox
         Me.Hide()
     End Sub
 
-    Private Sub ClearBack(ByVal a As Object, ByVal b As EventArgs)
+    Private Sub ClearBack(ByVal sender As Object, ByVal e As EventArgs)
         Me.BackColor = SystemColors.Control
-        DirectCast(a, Windows.Forms.Timer).Stop()
-        DirectCast(a, Windows.Forms.Timer).Dispose()
+        DirectCast(sender, Windows.Forms.Timer).Stop()
+        DirectCast(sender, Windows.Forms.Timer).Dispose()
     End Sub
 End Class
 End Namespace
