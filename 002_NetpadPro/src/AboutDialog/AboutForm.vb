@@ -4,13 +4,13 @@ Partial Friend Class AboutForm
     ''' The "A" alias calls the ANSI entry point, so String arguments are converted from Unicode
     ''' when passed.
     ''' </summary>
-    Private Declare Function RegOpenKeyEx Lib "advapi32" Alias "RegOpenKeyExA" (ByVal p0 As Integer, ByVal p1 As String, ByVal p2 As Integer, ByVal p3 As Integer, ByRef p4 As Integer) As Integer
+    Private Declare Function RegOpenKeyEx Lib "advapi32" Alias "RegOpenKeyExA" (ByVal hKey As Integer, ByVal lpSubKey As String, ByVal ulOptions As Integer, ByVal samDesired As Integer, ByRef phkResult As Integer) As Integer
     ''' <summary>
-    ''' p4 must already hold at least p5 characters, because the call writes the value into that
+    ''' lpData must already hold at least lpcbData characters, because the call writes the value into that
     ''' buffer.
     ''' </summary>
-    Private Declare Function RegQueryValueEx Lib "advapi32" Alias "RegQueryValueExA" (ByVal p0 As Integer, ByVal p1 As String, ByVal p2 As Integer, ByRef p3 As Integer, ByVal p4 As String, ByRef p5 As Integer) As Integer
-    Private Declare Function RegCloseKey Lib "advapi32" (ByVal p0 As Integer) As Integer
+    Private Declare Function RegQueryValueEx Lib "advapi32" Alias "RegQueryValueExA" (ByVal hKey As Integer, ByVal lpValueName As String, ByVal lpReserved As Integer, ByRef lpType As Integer, ByVal lpData As String, ByRef lpcbData As Integer) As Integer
+    Private Declare Function RegCloseKey Lib "advapi32" (ByVal hKey As Integer) As Integer
     Dim mValue As Object
 
 
