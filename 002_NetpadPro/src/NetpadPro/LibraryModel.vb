@@ -73,8 +73,7 @@ Public Class LibraryObject
 
     Public Sub New(ByVal line As String, ByVal scripts As List(Of String))
         Me.line = line
-        Dim name As String = Split(line, vbTab)(0)
-        scripts.Insert(0, name)
+        scripts.Insert(0, Split(line, vbTab)(0))
         scripts.Add(EMPTY)
         Me.object_scripts = scripts.ToArray()
     End Sub
