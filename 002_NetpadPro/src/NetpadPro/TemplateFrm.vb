@@ -13,9 +13,8 @@ Public Class TemplateFrm
         Dim di As New IO.DirectoryInfo(GlobalClass.CurrentUserDirectory & "\RP\")
         ' Until the RP folder exists the list stays empty.
         If Not di.Exists Then Exit Sub
-        Dim aryFi As IO.FileInfo() = di.GetFiles("*.frg")
         Dim fi As IO.FileInfo
-        For Each fi In aryFi
+        For Each fi In di.GetFiles("*.frg")
             ' Only the bare file name is listed and returned; the caller must prepend the RP
             ' folder.
             Me.TemplateLst.Items.Add(fi.Name)
