@@ -12,10 +12,9 @@ Public Class LibraryFrm
     Dim object_library_length As Integer
     Dim library_key As Integer
     ''' <summary>
-    ''' -1 marks no drag in progress. The drop handler tests these against NOT_SET, so the two must
-    ''' agree.
+    ''' NOT_SET marks no drag in progress; the drop handler tests these against it.
     ''' </summary>
-    Dim DndSourceShapeIndex As Integer = -1, DndLastTargetIndex As Integer = -1
+    Dim DndSourceShapeIndex As Integer = NOT_SET, DndLastTargetIndex As Integer = NOT_SET
     Dim move_library_object_dialog As Boolean
     Dim Moving_Mouse As Boolean
 
@@ -356,7 +355,7 @@ Cleanup:
         Dim pic_char As Integer = LowestAlpha36Index
         Dim alpha_pic_char As Integer = LowestAlpha36Index
         Dim assign As Integer = ASCII_LOWERCASE_A
-        Dim uline As Integer = library_pictureboxes
+        Dim pictureboxes_before_load As Integer = library_pictureboxes
 
         ' Send the task to the more universal Library function
         Call LoadLibrary("FALSE")
@@ -364,7 +363,7 @@ Cleanup:
         library_undo_stack = New Microsoft.VisualBasic.Collection
 
         ' This block runs only if the load changed library_pictureboxes.
-        If (uline <> library_pictureboxes) Then
+        If (pictureboxes_before_load <> library_pictureboxes) Then
             ' Shift the line number down two lines when words were found.
             line_number_char_index = pic_char - 2
 
@@ -654,8 +653,7 @@ Cleanup:
         End If
 
         Dim destination As Integer
-        Dim d As String = e.Data.GetData(System.String.Empty.GetType)
-        DndSourceShapeIndex = CInt(ProgressBar1.Value + NumOffset(d))
+        DndSourceShapeIndex = ProgressBar1.Value + NumOffset(e.Data.GetData(System.String.Empty.GetType))
 
         ' Move items are just exchanged.
         e.Effect = DragDropEffects.Move
